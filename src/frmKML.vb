@@ -713,7 +713,7 @@ Friend Class frmKML
                 End If
                 ' Only the wind-rose plot type writes anything. For any other type no plot method
                 ' runs, yet bOk is still set True.
-                If Plot.Type = modDichiarazioni.PlotType.WindRose Then
+                If Plot.Type = Ptype.WindRose Then
                     .PlotWindRose()
                 End If
 

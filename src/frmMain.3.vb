@@ -63,7 +63,7 @@ Partial Friend Class frmMain
 
             chkDeleteLoading.Checked = bDeleteNotesLoading
             chkDeleteAnalysing.Checked = bDeleteNotesAnalysing
-            If Plot.Type = iPlotType.PLT_WINDROSE Then
+            If Plot.Type = Ptype.WindRose Then
                 txtZoomFactor.Text = Scales.rWR.ToString
             Else
                 txtZoomFactor.Text = Scales.rData.ToString

@@ -493,7 +493,7 @@ Friend Class frmSHP
             CircularFenceSHP.GetRadiuses()
 
             ' plot SHP wind rose
-            If Plot.Type = PlotCategories.CircularSectors Then
+            If Plot.Type = Ptype.WindRose Then
                 CircularFenceSHP.PlotWindRose_NEW()
             End If
 

@@ -33,7 +33,7 @@ Public Class frmScale
          Scales.bFixedSize = chkFixedSize.Checked
 
          'Display in the main form the used scale
-         If Plot.Type = ecPlot.eWindRose Then
+         If Plot.Type = Ptype.WindRose Then
             frmMain.txtZoomFactor.Text = Scales.rWR.ToString
          Else
             frmMain.txtZoomFactor.Text = Scales.rData.ToString

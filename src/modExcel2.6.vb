@@ -1,9 +1,5 @@
 Partial Module modExcel2
 
-    Private sPreTitle As String,
-            cFontColor As System.Drawing.Color,
-            cInteriorColor As System.Drawing.Color,
-            iSheets As Byte
 
     ''' <summary>
     ''' Writes a joint table. Row 1 holds the interval labels from column B on. Each following row
