@@ -51,10 +51,11 @@ Partial Friend Class frmMain
             Me.Text = Me.Text & " " & sVersion
             Dim sHashDll As String = GetSHA1(Application.StartupPath & "\wrn.dll")
             Me.Text = Me.Text & " (Evaluation version)"
-            ' Application.Exit returns to this handler, so the steps below still run before the
-            ' message loop ends.
+            ' .NET ends the process in FormClosed after Application.Exit; Mono raises no FormClosed
+            ' for it, hence End.
             If Not oEW.Buio(sHashDll) = "BJ+7MI8GfkCFg8/F6hh6v9sDU5RKgZQ9RFaskj9TeUswCd/1+KZ+wYOLdgOb7zxj" Then
                 Application.Exit()
+                End
             End If
 
             txtNotes.Text = String.Empty
@@ -76,6 +77,9 @@ Partial Friend Class frmMain
             Dim sInnerException As String = If(ex.InnerException Is Nothing, String.Empty, ex.InnerException.ToString)
             IssueErrorMessage("Error initialising the application." & vbCrLf & ex.Message & vbCrLf & "Please report this problem and the log file contents to info@meteo-vendor.example. Thank you." & vbCrLf & "Log file: " & sErrorMessage & vbCrLf & "Additional information: " & vbCrLf & sInnerException)
             WriteErrorLog(ex)
+            ' The checks above did not complete, so the main window must not open.
+            Application.Exit()
+            End
         End Try
 
     End Sub
@@ -121,6 +125,7 @@ Partial Friend Class frmMain
         ' ShowDialog blocks, so bEXA is read only after any licence form has closed.
         If bEXA Then
             Application.Exit()
+            End
         End If
 
     End Sub
@@ -172,7 +177,9 @@ Partial Friend Class frmMain
             If MessageBox.Show("Are you sure you want to Exit the application ?", "Exit", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = vbCancel Then
                 e.Cancel = True
             End If
-        Else
+        ElseIf e.CloseReason <> CloseReason.ApplicationExitCall Then
+            ' A close that Application.Exit started is not passed back to it: .NET ignores the
+            ' re-entry, Mono would repeat it until the stack overflows.
             Application.Exit()
         End If
     End Sub
