@@ -68,7 +68,7 @@ Public Class frmAbout
         Me.Close()
     End Sub
 
-    Private Sub lblZalroniaSite_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lblZalroniaSite_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblZalroniaSite.LinkClicked
         Dim sURL As String = "https://www.zalronia.com"
 
         ' The browser opens only after the availability check passes. Otherwise the user is told

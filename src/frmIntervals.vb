@@ -529,7 +529,7 @@ Public Class frmIntervals
 
     End Sub
 
-    Private Sub btnLoad_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLoad.Click
+    Private Sub btnLoad_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLoad.Click, btnLoadLevels.Click
         'carica i livelli da un file formattato .csv
         Dim LoadDlg As New OpenFileDialog
         LoadDlg.Filter = "Comma Separated Values (*.csv)|*.csv"

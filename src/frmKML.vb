@@ -683,6 +683,8 @@ Friend Class frmKML
                 .ConstantHeight = KMLSettings.bConstantHeight,
                 .MinHeight = KMLSettings.dMinHeight,
                 .MaxHeight = KMLSettings.dMaxHeight,
+                .MinFlatHeight = KMLSettings.dMinFlatHeight,
+                .MaxFlatHeight = KMLSettings.dMaxFlatHeight,
                 .LegendCaptions = LegendaPlot.Caption,
                 .Directions = Plot.iDirections,
                 .Speeds = iIntervals,

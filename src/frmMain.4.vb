@@ -858,7 +858,7 @@ Partial Friend Class frmMain
                     ' font attributes 
                     .FntBold = False
                     .FntItalic = False
-                    .FntName = CStr(False)
+                    .FntName = NotesPlot.sFontName
                     .FntSize = NotesPlot.iFontSize
                     .MarginX = 5
                     .MarginY = 5

@@ -356,7 +356,8 @@ Partial Friend Class frmMain
                     For iDirection = 0 To Plot.iDirections - 1
                         Dim rAngoloDXF As Double
                         rAngoloDXF = 270 + ((iDirection + 1) * rSector) - rDelta
-                        rRadius = (RadiusSum(iDirection) - rCombinedEvents(iDirection, iInterval)) * rZoom * rScale
+                        rRadius = RadiusSum(iDirection) * rZoom * rScale
+                        RadiusSum(iDirection) = RadiusSum(iDirection) - rCombinedEvents(iDirection, iInterval)
                         If InnerCircle.bDraw Or Calms.bCircle Then
                             ' Squeezes the wedge into the ring between the calms circle and the
                             ' outer radius. With rMedMaxValue 1000, rCalmsRadius 100 and rRadius

@@ -1,6 +1,6 @@
 Public Class frmPositioner
 
-    Dim Position As Point
+    Dim Position As PointF
 
     Private Sub frmPositioner_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
@@ -36,7 +36,8 @@ Public Class frmPositioner
         End Select
 
         picObject.Left = Position.X * picMain.Width
-        picObject.Top = Position.Y * picMain.Height
+        ' Y counts up from the bottom edge, as in picObject_MouseMove.
+        picObject.Top = (1 - Position.Y) * picMain.Height
 
     End Sub
 

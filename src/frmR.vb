@@ -103,7 +103,7 @@ Partial Public Class frmR
 
     End Sub
 
-    Private Sub txtActivationKey_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtActivationKey_TextChanged(sender As Object, e As EventArgs) Handles txtActivationKey.TextChanged
         ValidateLicenseKey(txtActivationKey.Text)
     End Sub
 

@@ -39,7 +39,7 @@ Public Class frmSeparationDistance
                 txtProbability.Text = Separation.rProbability.ToString
                 txtXSource.Text = Separation.rXSource.ToString
                 txtYSource.Text = Separation.rYSource.ToString
-                txtSourceExtension.Text = Separation.rYSource.ToString
+                txtSourceExtension.Text = Separation.rSourceExtension.ToString
             Else
                 chkCalculate.CheckState = CheckState.Unchecked
                 ' When the calculation is off, the fields are left blank rather than showing
@@ -72,6 +72,7 @@ Public Class frmSeparationDistance
             Separation.rProbability = CSng(txtProbability.Text)
             Separation.rXSource = CSng(txtXSource.Text)
             Separation.rYSource = CSng(txtYSource.Text)
+            Separation.rSourceExtension = CSng(txtSourceExtension.Text)
 
             ' The dialog closes only after the input checks pass; otherwise it stays open with the
             ' markers shown.
@@ -137,7 +138,7 @@ Public Class frmSeparationDistance
         Return sError Is Nothing
     End Function
 
-    Private Sub txtOER_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtOER_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtOER.KeyPress
         Dim KeyAscii As Short = CShort(Asc(eventArgs.KeyChar))
         tBox = txtOER : AccettaSoloNumeri(KeyAscii, tBox, False, True)
         eventArgs.KeyChar = Chr(KeyAscii)
@@ -146,7 +147,7 @@ Public Class frmSeparationDistance
             eventArgs.Handled = True
         End If
     End Sub
-    Private Sub txtProbability_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtProbability_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtProbability.KeyPress
         Dim KeyAscii As Short = CShort(Asc(eventArgs.KeyChar))
         tBox = txtProbability : AccettaSoloNumeri(KeyAscii, tBox, False, True)
         eventArgs.KeyChar = Chr(KeyAscii)

@@ -414,7 +414,7 @@ Public Class frmType
         End If
     End Sub
 
-    Private Sub scrSize_Scroll(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs)
+    Private Sub scrSize_Scroll(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs) Handles scrSize.Scroll
 
         lblPointSize.Text = scrSize.Value.ToString
 

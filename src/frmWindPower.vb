@@ -81,7 +81,7 @@ Public Class frmWindPower
         Try
 
             ' Site
-            WindPower.bCalculate = chkWindPower.Checked
+            chkWindPower.Checked = WindPower.bCalculate
             grpSite.Enabled = WindPower.bCalculate
             grpTurbineFeatures.Enabled = WindPower.bCalculate
 

@@ -300,7 +300,7 @@ Module modBatch
             'set up a zero joint table
             For iWD = 0 To Plot.iDirections - 1
                 For iWS = 0 To iIntervals - 1
-                    rCombinedEvents(iWD, iWS) = Nothing
+                    BatchVariables.rCombinedEvents(iWD, iWS) = Nothing
                 Next iWS
             Next iWD
 

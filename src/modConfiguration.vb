@@ -1016,7 +1016,7 @@ Module modConfiguration
       ' below then returns its default, so an older file without a section loads with defaults for
       ' it.
       Plot.Type = CType(GetChildValue(root_node, "PlotType", "byt", 0), Ptype)
-      Plot.iDirections = CType(GetChildValue(root_node, "PlotDirections", "byt", 0), Short)
+      Plot.iDirections = CType(GetChildValue(root_node, "PlotDirections", "int", 0), Short)
       ' The default True applies only when the element is missing; a present element with other
       ' text reads as False.
       Plot.bNoSpaces = CType(GetChildValue(root_node, "PlotNoSpaces", "boo", True), Boolean)

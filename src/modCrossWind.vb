@@ -104,7 +104,7 @@ Module modCrossWind
                     iCount += 1 'Increment observations
 
                     'Cross wind comp. over runway
-                    Dim dTheta As Double = (DatiMeteo(iNdx).WD - dRunwayOrientation) * dDeg2Rad
+                    Dim dTheta As Double = (DatiMeteo(iNdx).WDw - dRunwayOrientation) * dDeg2Rad
                     ' With direction 90, runway 0, speed 10 and gust factor 1, the crosswind is 10
                     ' and the head/tailwind 0. Direction 0 gives crosswind 0 and headwind 10.
                     Dim dXwindComp As Double = CrossWind.dGustFactor * DatiMeteo(iNdx).WS * Math.Sin(dTheta)

@@ -146,10 +146,8 @@ Partial Module modWindRose
                 ' therefore needs at least iBinMax + 1 elements in it.
                 WindPower.iWorkingHours = .WorkingHours
                 For BinNum As Integer = 0 To WindPower.iBinMax
-                    ' This divides by iBinCount, the last index rather than the count. With one
-                    ' kept sample it is a Single division by zero, which yields Infinity or NaN
-                    ' instead of an exception.
-                    WindPower.rProbability(BinNum) = CSng(WindPower.iWorkingHours(BinNum)) / CSng(iBinCount)
+                    ' iBinCount is the last index, so the number of samples is iBinCount + 1.
+                    WindPower.rProbability(BinNum) = CSng(WindPower.iWorkingHours(BinNum)) / CSng(iBinCount + 1)
                 Next
             End With
             If Not objWP Is Nothing Then

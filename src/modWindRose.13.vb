@@ -410,7 +410,7 @@ Partial Module modWindRose
 
         ' The factor is chosen by the enum's numeric value, so this array's order must follow
         ' WindSpeedUnits_enum and cover all of its values.
-        Dim rConversionArray() As Single = {1.9438462, 0.00053995680346, 0.8695652, 1}
+        Dim rConversionArray() As Single = {1.9438462, 0.53995680346, 0.8695652, 1}
         Dim rTmpWS As Single = rWS * rConversionArray(iWSU)
 
         For i As Integer = 0 To iBeaufortClasses - 1

@@ -312,6 +312,9 @@ Partial Module modWindRose
                         s = CSng(sTemp(UBound(sTemp) - 1))
                     End If
 
+                Else
+                    ' a blank direction or speed is a missing value
+                    bReadOkay = False
                 End If
 
                 If Not bReadOkay Then

@@ -238,6 +238,7 @@ Partial Module modWindRose
                         'missing wind direction
                         If wdir_str = "99" Or wspd_str = "999" Then
                             nDatiNonValidi += 1
+                            Continue Do
                         Else
                             wdir = CSng(wdir_str) * 10
                             wspd = CSng(wspd_str) * 0.514444
@@ -323,6 +324,7 @@ Partial Module modWindRose
         Dim xIn As Integer = FreeFile()
         Try
             DataInfo.iValidData = 0
+            nDatiNonValidi = 0
             ' The file is checked against the direction and speed-interval options first, so every
             ' line fits the array sized below.
             If bCorrectFrequencyFormat() = False Then GoTo strExit

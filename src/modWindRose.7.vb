@@ -470,9 +470,9 @@ Partial Module modWindRose
                         ' the analysis is in progress.
                         Application.DoEvents()
                         CrossHead_Wind(Giorno * CrossWind.dROS, CrossWind.dDCC)
-                        iRunway = iRunway + 1
                         ' The loop stops at the first runway whose bError flag is set.
                         If Runway(iRunway).bError Then Exit For
+                        iRunway = iRunway + 1
                     Next Giorno
                     frmMain.pgbMainMask.Visible = False
                 End If

@@ -31,8 +31,8 @@ Partial Module modWindRose
             Dim WS(iDataInInterval(iBlock) - 1) As Single
 
             For i As Integer = 0 To iDataInInterval(iBlock) - 1
-                WD(i) = rWindData(iBlock, i).rWD
-                WS(i) = rWindData(iBlock, i).rWS
+                WD(i) = rWindData(iBlock, i + 1).rWD
+                WS(i) = rWindData(iBlock, i + 1).rWS
             Next
 
             ' Reset before the count check so that a block that is empty in this run is not
@@ -198,9 +198,9 @@ Partial Module modWindRose
                     End If
                 End If
 
-                ' DayOfWeek numbers Sunday as 0 through Saturday as 6, and that number indexes
-                ' bDays directly.
-                iDW = dtDT.DayOfWeek
+                ' DayOfWeek numbers Sunday as 0 through Saturday as 6, while bDays runs Monday (0)
+                ' to Sunday (6).
+                iDW = (dtDT.DayOfWeek + 6) Mod 7
 
                 If DateTimeFilter.bDays(iDW) Then 'day requirement is met
                     bDat = False

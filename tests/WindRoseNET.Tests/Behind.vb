@@ -41,6 +41,15 @@ Friend Module Behind
     End Sub
 
     ''' <summary>
+    ''' Clicks a menu item or toolbar button of the main window, then stops the evaluation timer
+    ''' that analysis and plotting arm, so that it does not end the test run.
+    ''' </summary>
+    Friend Sub Click(oItem As ToolStripItem)
+        oItem.PerformClick()
+        Main.Timer1.Stop()
+    End Sub
+
+    ''' <summary>
     ''' Writes a test input file in the temporary folder and returns its path.
     ''' </summary>
     Friend Function TestFile(sName As String, ParamArray sLines() As String) As String
