@@ -74,7 +74,7 @@ Public Class frmAbout
         ' The browser opens only after the availability check passes. Otherwise the user is told
         ' the site could not be reached.
         If WebSiteIsAvailable(sURL) Then
-            System.Diagnostics.Process.Start(sURL)
+            OpenDocument(sURL)
             Return
         Else
             MessageBox.Show("Unable to connect to the Zalronia site." & vbCr & vbLf & "Are you connected to the Internet ?", "No Response", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

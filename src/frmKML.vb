@@ -155,7 +155,7 @@ Friend Class frmKML
             If bOk Then
                 If MessageBox.Show("Plot correctly exported." & vbCrLf & "Do you want to open it?", "WindRose PRO", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                     Try
-                        Process.Start(KMLSettings.sFile)
+                        OpenDocument(KMLSettings.sFile)
                     Catch ex As Exception
                         IssueErrorMessage("Unable to open the file in Google Earth." & vbCrLf & ex.Message)
                     End Try

@@ -151,7 +151,7 @@ Partial Public Class frmR
         ' The browser is opened only when WebSiteIsAvailable returns True; otherwise a message is
         ' shown instead.
         If WebSiteIsAvailable(sWebAddress) Then
-            Process.Start(sWebAddress)
+            OpenDocument(sWebAddress)
         Else
             MessageBox.Show("Unable to connect to the Zalronia site." & vbCrLf &
                             "Are you connected to the Internet ?", "No Response",
@@ -473,7 +473,7 @@ Partial Public Class frmR
         Const sWebAddress As String = "https://qlm1.net/zalronia/qlmcustomersite/QlmRegistrationForm.aspx?is_args=WR_Trial"
 
         If WebSiteIsAvailable(sWebAddress) Then
-            Process.Start(sWebAddress)
+            OpenDocument(sWebAddress)
         Else
             MessageBox.Show("Unable to connect to the Internet." & vbCrLf &
                            "Please check your connection.", "No Response",

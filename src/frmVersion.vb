@@ -135,7 +135,7 @@ Public Class frmVersion
     Private Sub lnkRenew_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkRenew.LinkClicked
         Dim path As String = "https://shop.example/renew-maintenance"
         If WebSiteIsAvailable(path) = True Then
-            System.Diagnostics.Process.Start(path)
+            OpenDocument(path)
         Else
             MessageBox.Show("Unable to connect to the web site." & Microsoft.VisualBasic.ChrW(13) & Microsoft.VisualBasic.ChrW(10) _
                         & "Are you connected to the Internet ?", "No Response", MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -191,7 +191,7 @@ Friend Module modUtilities
 
     Public Sub ShowFile(sFile As String)
         If File.Exists(sFile) Then
-            Process.Start(sFile)
+            OpenDocument(sFile)
         Else
             MessageBox.Show("Unable to load file " & vbCrLf & sFile,
                             "WindRose PRO",
@@ -411,7 +411,7 @@ Friend Module modUtilities
 
     Public Sub GoToURL(sURL As String)
         If WebSiteIsAvailable(sURL) Then
-            Process.Start(sURL)
+            OpenDocument(sURL)
         Else
             MessageBox.Show("Unable to connect to Internet." & vbCrLf &
                         "Please check the network connection.",
@@ -475,9 +475,21 @@ Friend Module modUtilities
         Return dResult
     End Function
 
+    ''' <summary>
+    ''' Opens a document or a link with the desktop's program for it: through the shell on
+    ''' Windows, through xdg-open elsewhere, since Mono can't start a document itself.
+    ''' </summary>
+    Public Sub OpenDocument(sTarget As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & sTarget & """")
+        Else
+            Process.Start(sTarget)
+        End If
+    End Sub
+
     Public Sub OpenFile(sFileToOpen As String)
         If File.Exists(sFileToOpen) Then
-            Process.Start(sFileToOpen)
+            OpenDocument(sFileToOpen)
         Else
             MessageBox.Show("Unable to open file" & vbCrLf &
                             sFileToOpen,

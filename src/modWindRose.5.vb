@@ -243,7 +243,7 @@ Partial Module modWindRose
             bUseDateTime = True
 
             'open the text file with meteo data
-            If File.Exists(sFileISD) Then System.Diagnostics.Process.Start(sFileISD)
+            If File.Exists(sFileISD) Then OpenDocument(sFileISD)
 
         Catch ex As Exception
 
@@ -425,7 +425,7 @@ Partial Module modWindRose
             bUseDateTime = True
 
             'open the text file with meteo data
-            If File.Exists(sFileISD) Then System.Diagnostics.Process.Start(sFileISD)
+            If File.Exists(sFileISD) Then OpenDocument(sFileISD)
 
         Catch ex As Exception
 

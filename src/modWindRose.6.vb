@@ -134,7 +134,7 @@ Partial Module modWindRose
             bUseDateTime = True
             If IO.File.Exists(CType(sFileOut, String)) Then
                 ' The report opens in the program associated with .txt files.
-                Process.Start(sFileOut)
+                OpenDocument(sFileOut)
             End If
 
         Catch ex As Exception
@@ -292,7 +292,7 @@ Partial Module modWindRose
 
             bUseDateTime = True
             If IO.File.Exists(CType(sFileOut, String)) Then
-                Process.Start(sFileOut)
+                OpenDocument(sFileOut)
             End If
 
         Catch ex As Exception
