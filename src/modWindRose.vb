@@ -31,6 +31,8 @@ Partial Module modWindRose
             If Not IO.Directory.Exists(ProgramInfo.sApplicationFolder) Then IO.Directory.CreateDirectory(ProgramInfo.sApplicationFolder)
             sDataPath = String.Empty
             sSavePath = String.Empty
+            ' The user guide ships beside the program.
+            sUserGuideFile = IO.Path.Combine(Application.StartupPath, "README.md")
             bHourly = True
             bIsRegistered = False
 
