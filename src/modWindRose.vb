@@ -75,11 +75,6 @@ Partial Module modWindRose
             ' Uses iCardinalPoints set above (8), giving labels 0 to 7.
             ReDim Circles.sCardinalLabels(Circles.iCardinalPoints - 1)
 
-            ReDim DateTimeFilter.bDays(6)
-            ReDim DateTimeFilter.bHours(23)
-            ReDim DateTimeFilter.iYears(1)
-            ReDim DateTimeFilter.bMonths(11)
-
             With TypicalDay
                 ReDim .iCounts(23)
                 ReDim .dAveSinWD(23)

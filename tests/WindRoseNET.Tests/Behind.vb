@@ -16,12 +16,32 @@ Friend Module Behind
         End Get
     End Property
 
+    ''' <summary>The texts of the message boxes that the jobs showed, dismissed as they appeared.</summary>
+    Friend Messages As New List(Of String)
+    ''' <summary>The answer given to the next message boxes; None closes them.</summary>
+    Friend MessageAnswer As DialogResult = DialogResult.None
+    <ThreadStatic> Private tmrMessages As System.Windows.Forms.Timer
+
     Friend Sub SetUp()
+        Messages.Clear()
+        MessageAnswer = DialogResult.None
+        If tmrMessages Is Nothing Then
+            tmrMessages = New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler tmrMessages.Tick, AddressOf DismissMessages
+            tmrMessages.Start()
+        End If
         UserCultureInfo = New CultureInfo("en-US", False)
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", False)
         Initialisation()
         oEW = New wrn.wrn()
         ButtonsInitialState()
+    End Sub
+
+    Private Sub DismissMessages(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+            Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+            If MessageAnswer = DialogResult.None Then f.Close() Else f.DialogResult = MessageAnswer
+        Next
     End Sub
 
     ''' <summary>
@@ -58,6 +78,31 @@ Friend Module Behind
         Dim sFile As String = Path.Combine(sFolder, sName)
         File.WriteAllLines(sFile, sLines)
         Return sFile
+    End Function
+
+    ''' <summary>
+    ''' Loads hourly records (date and hour, direction, speed) as an AERMOD surface file through
+    ''' Load data and its dialog.
+    ''' </summary>
+    Friend Sub LoadRecords(ParamArray oRecords() As Object)
+        Dim sLines As New List(Of String) From {"   45.500N   9.200E  UA_ID: 12345  SF_ID: 67890  OS_ID:  VERSION: 21112"}
+        For i As Integer = 0 To oRecords.Length - 1 Step 3
+            Dim dt As Date = CDate(oRecords(i))
+            sLines.Add(String.Format(Globalization.CultureInfo.InvariantCulture,
+                "{0:yy} {1,2} {2,2} {3,3} {4,2} -10.0 0.300 -9.000 -9.000 -999. 300. 150.0 0.1000 1.00 0.20 {5:0.00} {6:0.0} 10.0 275.0 2.0 0 0.00 80. 1010. 10",
+                dt, dt.Month, dt.Day, dt.DayOfYear, dt.Hour, oRecords(i + 2), oRecords(i + 1)))
+        Next
+        DataInfo.sFile = TestFile("records.sfc", sLines.ToArray)
+        WhenShown(Of frmAERMOD)(Sub(f) f.btnRead.PerformClick())
+        Main.LoadData(3)
+    End Sub
+
+    ''' <summary>
+    ''' Analyses the loaded data as Actions > Analyse does and returns the report.
+    ''' </summary>
+    Friend Function Analyse() As String
+        Click(Main.AnalyseToolStripMenuItem)
+        Return File.ReadAllText(sOutputFile)
     End Function
 
 End Module
