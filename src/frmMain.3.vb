@@ -401,7 +401,7 @@ Partial Friend Class frmMain
         Try
 
             Dim SaveFileDialog1 As New SaveFileDialog
-            SaveFileDialog1.Filter = sFileDescription & " (*." & sExt & ")"
+            SaveFileDialog1.Filter = sFileDescription & " (*." & sExt & ")|*." & sExt
             SaveFileDialog1.DefaultExt = sExt
             SaveFileDialog1.OverwritePrompt = bOverwrite
             SaveFileDialog1.FileName = String.Empty

@@ -48,10 +48,10 @@ Friend Module Behind
     ''' While the caller's next step shows a dialog modally, runs act on the first visible form of
     ''' type T.
     ''' </summary>
-    Friend Sub WhenShown(Of T As Form)(act As Action(Of T))
+    Friend Sub WhenShown(Of T As Form)(act As Action(Of T), Optional sTypeName As String = Nothing)
         Dim oTimer As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler oTimer.Tick, Sub()
-                                    Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                    Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (sTypeName Is Nothing OrElse x.GetType().Name = sTypeName))
                                     If f IsNot Nothing Then
                                         oTimer.Stop()
                                         act(f)
@@ -67,6 +67,16 @@ Friend Module Behind
     Friend Sub Click(oItem As ToolStripItem)
         oItem.PerformClick()
         Main.Timer1.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next file dialog (open or save) with sFile.
+    ''' </summary>
+    Friend Sub ChooseFile(sFile As String)
+        WhenShown(Of Form)(Sub(f)
+                               f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                               f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                           End Sub, "DialogForm")
     End Sub
 
     ''' <summary>

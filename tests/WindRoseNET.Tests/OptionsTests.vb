@@ -1,0 +1,72 @@
+Public Class OptionsTests
+
+    Public Sub New()
+        SetUp()
+    End Sub
+
+    <Fact>
+    Public Sub ConfigurationSavedFromTheMenuLoadsBack()
+        Plot.iDirections = 360
+        Plot.Type = Ptype.Rays
+        TitoloPlot.Caption = "Station 12"
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "WindRoseNET.Tests", "options.xml")
+        If File.Exists(sFile) Then File.Delete(sFile)
+        ChooseFile(sFile)
+        Click(Main.SaveConfigurationToolStripMenuItem)
+        Assert.Equal(sFile, sConfigurationFile)
+
+        SetUp()
+        Assert.Equal(16S, Plot.iDirections)
+        ChooseFile(sFile)
+        Click(Main.LoadToolStripButton)
+        Assert.Equal(360S, Plot.iDirections)
+        Assert.Equal(Ptype.Rays, Plot.Type)
+        Assert.Equal("Station 12", TitoloPlot.Caption)
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub TurbineFileSavedByTheCatalogueLoadsInWindPower()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "WindRoseNET.Tests", "turbines.trb")
+        If File.Exists(sFile) Then File.Delete(sFile)
+        WhenShown(Of frmTurbines)(Sub(f)
+                                      f.txtBuilder.Text = "Acme"
+                                      f.txtModel.Text = "AW-50"
+                                      f.txtRatedPower.Text = "50"
+                                      f.txtDiameter.Text = "20"
+                                      f.txtSweptArea.Text = "314.16"
+                                      f.txtMinHubHeight.Text = "20"
+                                      f.txtMaxHubHeight.Text = "40"
+                                      f.txtCutIn.Text = "3"
+                                      f.txtRatedSpeed.Text = "11"
+                                      f.txtCutOut.Text = "25"
+                                      ' the grid holds one row a m/s from cut in to cut out
+                                      For Each oRow As DataGridViewRow In f.grdPowerCurve.Rows
+                                          oRow.Cells(1).Value = Math.Min(50.0F, (CSng(oRow.Cells(0).Value) - 3) * 6.25F)
+                                      Next
+                                      f.btnAdd.PerformClick()
+                                      ChooseFile(sFile)
+                                      f.btnSave.PerformClick()
+                                      f.Close()
+                                  End Sub)
+        Click(Main.TurbinesToolStripMenuItem)
+        Assert.True(File.Exists(sFile))
+
+        Turbines = Nothing
+        WindPower.bCalculate = True
+        Dim sChoice As String = Nothing
+        WhenShown(Of frmWindPower)(Sub(f)
+                                       f.chkUseFile.Checked = True
+                                       ChooseFile(sFile)
+                                       f.btnLoad.PerformClick()
+                                       sChoice = f.cmbTurbine.Items(f.cmbTurbine.Items.Count - 1)
+                                       f.Close()
+                                   End Sub)
+        Click(Main.WindPowerToolStripButton)
+        Assert.Equal("Acme - AW-50", sChoice)
+        Assert.Equal(23, Turbines(0).iLevels)
+        Assert.Equal(25.0F, Turbines(0).rPower(4))
+        Assert.Empty(Messages)
+    End Sub
+
+End Class
