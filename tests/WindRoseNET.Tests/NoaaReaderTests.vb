@@ -1,0 +1,87 @@
+''' <summary>
+''' Load data for the NOAA formats whose readers end by opening their log: each file holds one
+''' record that the reader counts as invalid, and the load goes through the opener without error.
+''' </summary>
+Public Class NoaaReaderTests
+
+    Public Sub New()
+        SetUp()
+    End Sub
+
+    Private Sub AssertLoaded(iTotal As Integer, iValid As Integer, sLog As String)
+        Assert.True(DataInfo.bInputFileRead)
+        Assert.Equal("Total data: " & iTotal, Main.lblTotalData.Text)
+        Assert.Equal(iValid, DataInfo.iValidData)
+        Assert.Empty(Messages)
+        Assert.True(File.Exists(ProgramInfo.sApplicationFolder & sLog))
+    End Sub
+
+    <Fact>
+    Public Sub IsdRecordsLoad()
+        Dim sRecord = Function(sDate As String, sDir As String, sType As String, sSpeed As String)
+                          Return "0118" & "010010" & "99999" & sDate & "4" & "+70933" & "-008667" & "FM-12" & "+0009" & "ENJA V020" &
+                                 sDir & "1" & sType & sSpeed & "1" & "22000" & "1" & "9" & "N" & "020000" & "1" & "9" & "9" &
+                                 "-0059" & "1" & "-0070" & "1" & "10176" & "1"
+                      End Function
+        DataInfo.sFile = TestFile("records.isd",
+            sRecord("202101010000", "270", "N", "0050"),
+            sRecord("202101010100", "999", "C", "0000"),
+            sRecord("202101010200", "090", "N", "9999"))
+        Filtering.bDataAbove = True
+        Main.LoadData(11)
+
+        AssertLoaded(3, 2, "isd.txt")
+        Assert.Equal(270.0F, DatiMeteo(0).WD)
+        Assert.Equal(5.0F, DatiMeteo(0).WS)
+        Assert.Equal(0.0F, DatiMeteo(1).WD)
+        Assert.Equal(1S, DatiMeteo(1).iHour)
+    End Sub
+
+    <Fact>
+    Public Sub IsdLiteRecordsLoad()
+        DataInfo.sFile = TestFile("records.isl",
+            "2021 01 01 00   -59   -70 10176   270    50     8 -9999 -9999",
+            "2021 01 01 01   -59   -70 10176   180    32     8 -9999 -9999",
+            "2021 01 01 02   -59   -70 10176   090 -9999     8 -9999 -9999")
+        Filtering.bDataBelow = True
+        Main.LoadData(12)
+
+        AssertLoaded(3, 2, "isd_lite.txt")
+        Assert.Equal(180.0F, DatiMeteo(1).WD)
+        Assert.Equal(3.2F, DatiMeteo(1).WS, 4)
+    End Sub
+
+    <Fact>
+    Public Sub Asos1MinuteRecordsLoadInMetresPerSecond()
+        Dim sRecord = Function(sTime As String, sObs As String)
+                          Return ("14739KBOS BOS2021010" & sTime & "0509").PadRight(67) & sObs.PadRight(24)
+                      End Function
+        DataInfo.sFile = TestFile("records.dat",
+            sRecord("1" & "0000", "   270    10   275    12"),
+            sRecord("1" & "0001", "   M      M     M     M "),
+            sRecord("1" & "0002", "   090     4"))
+        Main.LoadData(13)
+
+        AssertLoaded(3, 2, "asos_1min.txt")
+        Assert.Equal(270.0F, DatiMeteo(0).WD)
+        Assert.Equal(10 * 0.514444F, DatiMeteo(0).WS, 4)
+        Assert.Equal(2S, DatiMeteo(1).iMinute)
+    End Sub
+
+    <Fact>
+    Public Sub Asos5MinuteRecordsLoadAndAMissingWindGroupIsNotStored()
+        Dim sRecord = Function(sTime As String, sWind As String)
+                          Return ("14739KBOS BOS20210101" & sTime & "0509").PadRight(47) & ("5-MIN KBOS 01" & sTime & "Z").PadRight(19) & sWind & " 10SM CLR"
+                      End Function
+        DataInfo.sFile = TestFile("records.dat",
+            sRecord("0000", "27010KT"),
+            sRecord("0005", "99999KT"),
+            sRecord("0010", "09004KT"))
+        Main.LoadData(14)
+
+        AssertLoaded(3, 2, "asos_5min.txt")
+        Assert.Equal(90.0F, DatiMeteo(1).WD)
+        Assert.Equal(4 * 0.514444F, DatiMeteo(1).WS, 4)
+    End Sub
+
+End Class
