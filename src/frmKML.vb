@@ -743,7 +743,7 @@ Friend Class frmKML
             Dim legDat As New clsCreateLegend()
 
             sLegendName = Path.GetFileNameWithoutExtension(KMLSettings.sFile) & ".bmp"
-            Dim sFileBMP As String = Path.GetDirectoryName(KMLSettings.sFile) & "\" & sLegendName
+            Dim sFileBMP As String = Path.Combine(Path.GetDirectoryName(KMLSettings.sFile), sLegendName)
             Dim aFillColors(iIntervals - 1) As RGB_Tern_str
             Dim aOutlineColors(iIntervals - 1) As RGB_Tern_str
             For iInterval = 0 To CShort(iIntervals - 1)

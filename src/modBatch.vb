@@ -64,7 +64,7 @@ Module modBatch
 
             iDelta = 0
             rDeltaPercent = Circles.rDeltaPercent
-            sOutDir = Batch.sOutputDirectory & "\"
+            sOutDir = Batch.sOutputDirectory & IO.Path.DirectorySeparatorChar
             ' A blank prefix is dropped for plot names. Each plot name is the directory, the
             ' prefix and the group label, such as 05 or Jan-Mar, followed by the oFmt extension.
             If Batch.sPrefix.Trim <> String.Empty Then sOutDir = sOutDir & Batch.sPrefix
@@ -558,7 +558,7 @@ Module modBatch
         sLegendFile = String.Empty
         ' The separate legend is written only once, with the first plot, and only when legends are
         ' left out of the images. It is always a .bmp whatever oFmt is.
-        If bFirstTime And Batch.bShowlegend = False Then sLegendFile = Batch.sOutputDirectory & "\" & Batch.sPrefix & "Legend.bmp"
+        If bFirstTime And Batch.bShowlegend = False Then sLegendFile = Batch.sOutputDirectory & IO.Path.DirectorySeparatorChar & Batch.sPrefix & "Legend.bmp"
         oBatchWR.LegendFile = sLegendFile
 
         'set output information

@@ -37,7 +37,22 @@ Friend Module Behind
         ButtonsInitialState()
     End Sub
 
+    <ThreadStatic> Private oShown As Dictionary(Of Form, Date)
+
+    ''' <summary>
+    ''' Dismisses the message boxes, recording their texts, and closes any other dialog that stays
+    ''' open for more than 30 seconds, recording it as stuck, so that a test fails rather than hangs.
+    ''' </summary>
     Private Sub DismissMessages(sender As Object, e As EventArgs)
+        If oShown Is Nothing Then oShown = New Dictionary(Of Form, Date)
+        For Each f As Form In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal).ToList()
+            If Not oShown.ContainsKey(f) Then oShown(f) = Now
+            If (Now - oShown(f)).TotalSeconds > 30 Then
+                Messages.Add("stuck: " & f.GetType().Name & " " & f.Text)
+                oShown.Remove(f)
+                f.Close()
+            End If
+        Next
         For Each f As Form In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
             Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
             If MessageAnswer = DialogResult.None Then f.Close() Else f.DialogResult = MessageAnswer
@@ -67,6 +82,14 @@ Friend Module Behind
     Friend Sub Click(oItem As ToolStripItem)
         oItem.PerformClick()
         Main.Timer1.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' Presses a button of the main window, which is never shown (PerformClick needs a visible
+    ''' button).
+    ''' </summary>
+    Friend Sub Press(oButton As Button)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oButton, {EventArgs.Empty})
     End Sub
 
     ''' <summary>
