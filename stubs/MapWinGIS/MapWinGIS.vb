@@ -111,6 +111,8 @@ Namespace MapWinGIS
                         oCoords.Add(New Coordinate(p.x, p.y))
                     Next
                     If Not oCoords(0).Equals2D(oCoords(oCoords.Count - 1)) Then oCoords.Add(oCoords(0).Copy())
+                    ' A shapefile's outer ring runs clockwise.
+                    If NetTopologySuite.Algorithm.Orientation.IsCCW(oCoords.ToArray()) Then oCoords.Reverse()
                     Dim oAttributes As New AttributesTable()
                     For j As Integer = 0 To m_Fields.Count - 1
                         Dim v As Object = m_Values(i)(j)

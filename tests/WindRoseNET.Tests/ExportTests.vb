@@ -1,0 +1,68 @@
+Imports NetTopologySuite.IO.Esri
+
+Public Class ExportTests
+
+    Public Sub New()
+        SetUp()
+        LoadRecords(#2021-01-04 01:00#, 90, 1.0, #2021-01-04 02:00#, 90, 6.0, #2021-02-04 03:00#, 180, 3.0,
+                    #2021-03-04 04:00#, 270, 7.0, #2021-03-04 05:00#, 0, 12.0)
+        Analyse()
+        ' the exports are offered once a wind rose is drawn
+        Click(Main.DrawToolStripMenuItem)
+        Messages.Clear()
+    End Sub
+
+    Private Function TempFile(sName As String) As String
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "WindRoseNET.Tests", sName)
+        If File.Exists(sFile) Then File.Delete(sFile)
+        Return sFile
+    End Function
+
+    <Fact>
+    Public Sub KmlExportWritesTheRoseAndItsLegendAtTheFlatHeights()
+        Dim sFile As String = TempFile("rose.kml")
+        KMLSettings.dMinFlatHeight = 3
+        KMLSettings.dMaxFlatHeight = 7
+        MessageAnswer = DialogResult.No
+        WhenShown(Of frmKML)(Sub(f)
+                                 f.txtKMLFile.Text = sFile
+                                 f.chkLegend.Checked = True
+                                 f.chkConstantHeight.Checked = True
+                                 f.btnOk.PerformClick()
+                             End Sub)
+        Click(Main.KMLToolStripMenuItem)
+
+        Assert.Equal({"Plot correctly exported." & vbCrLf & "Do you want to open it?"}, Messages)
+        Dim sKml As String = File.ReadAllText(sFile)
+        Assert.Contains("<Polygon>", sKml)
+        Assert.Contains("rose.bmp", sKml)
+        Assert.Contains(",7", sKml)
+        Assert.True(New FileInfo(Path.Combine(Path.GetDirectoryName(sFile), "rose.bmp")).Length > 0)
+    End Sub
+
+    <Fact>
+    Public Sub ShpExportWritesOnePolygonForEachSectorAndClass()
+        Dim sFile As String = TempFile("rose.shp")
+        WhenShown(Of frmSHP)(Sub(f)
+                                 f.txtSHPFile.Text = sFile
+                                 f.chkDegDec.Checked = True
+                                 f.txtLatitude.Text = "45.5"
+                                 f.txtLongitude.Text = "9.2"
+                                 f.txtMaxRadius.Text = "1000"
+                                 f.btnOk.PerformClick()
+                             End Sub)
+        Click(Main.SHPToolStripMenuItem1)
+
+        Assert.Equal({"The shapefile has been produced." & vbCrLf & sFile}, Messages)
+        ' a sector of no events is an empty polygon
+        Dim oFeatures = Shapefile.ReadAllFeatures(sFile, New Shapefiles.Readers.ShapefileReaderOptions With {
+                                                      .GeometryBuilderMode = Shapefiles.Readers.GeometryBuilderMode.IgnoreInvalidShapes})
+        ' 16 directions by 3 speed classes
+        Assert.Equal(48, oFeatures.Length)
+        Dim oEast = oFeatures.Where(Function(x) CDbl(x.Attributes("Direction")) = 90).OrderBy(Function(x) CDbl(x.Attributes("SpeedLower"))).ToList()
+        Assert.Equal({0.0, 5.0, 10.0}, oEast.Select(Function(x) CDbl(x.Attributes("SpeedLower"))))
+        Assert.Equal({1.0, 1.0, 0.0}, oEast.Select(Function(x) CDbl(x.Attributes("Events"))))
+        Assert.True(oEast(1).Geometry.Area > oEast(0).Geometry.Area)
+    End Sub
+
+End Class
