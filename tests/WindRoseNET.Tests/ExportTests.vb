@@ -65,4 +65,32 @@ Public Class ExportTests
         Assert.True(oEast(1).Geometry.Area > oEast(0).Geometry.Area)
     End Sub
 
+    <Fact>
+    Public Sub DxfRoseStacksTheClassesOfEachSector()
+        Dim sFile As String = TempFile("rose.dxf")
+        ' DXF builds the drawing, then saves it after the protection check (btnDXF_Click)
+        GetType(frmMain).GetMethod("MakeDXF", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, Nothing)
+        Main.Timer1.Stop()
+        Assert.True(bDXF_Ok)
+        CType(GetType(frmMain).GetField("oDXF", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Main), clsDXF).Save(sFile)
+
+        ' the arcs of each class layer, one a direction in order
+        Dim sLines() As String = File.ReadAllLines(sFile).Select(Function(l) l.Trim).ToArray()
+        Dim oArcs As New Dictionary(Of String, List(Of Double))
+        For i As Integer = 0 To sLines.Length - 1
+            If sLines(i) = "ARC" AndAlso sLines(i + 2).StartsWith("ROSE") Then
+                If Not oArcs.ContainsKey(sLines(i + 2)) Then oArcs(sLines(i + 2)) = New List(Of Double)
+                oArcs(sLines(i + 2)).Add(CDbl(sLines(Array.IndexOf(sLines, "40", i) + 1)))
+            End If
+        Next
+        ' east: one event in the first class, one in the second
+        Dim rFirst As Double = oArcs("ROSE1")(4)
+        Assert.True(rFirst > 0)
+        Assert.Equal(2 * rFirst, oArcs("ROSE2")(4), 3)
+        Assert.Equal(2 * rFirst, oArcs("ROSE3")(4), 3)
+        ' west: one event in the second class
+        Assert.Equal(0.0, oArcs("ROSE1")(12))
+        Assert.Equal(rFirst, oArcs("ROSE2")(12), 3)
+    End Sub
+
 End Class
