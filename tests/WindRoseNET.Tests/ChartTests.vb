@@ -60,6 +60,8 @@ Public Class ChartTests
 
     <Fact>
     Public Sub PowerCurveChartShowsTheTurbinesCurve()
+        ' a new catalogue, without the turbines of another test
+        WindRose_NET.My.MyProject.Forms.frmTurbines = Nothing
         Dim rPower() As Double = Nothing
         WhenShown(Of frmChartPowerCurve)(Sub(f)
                                              rPower = f.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)).ToArray()
@@ -69,7 +71,7 @@ Public Class ChartTests
         MessageAnswer = DialogResult.OK
         WhenShown(Of frmTurbines)(Sub(f)
                                       f.txtBuilder.Text = "Acme"
-                                      f.txtModel.Text = "AW-50"
+                                      f.txtModel.Text = "AW-51"
                                       f.txtRatedPower.Text = "50"
                                       f.txtDiameter.Text = "20"
                                       f.txtSweptArea.Text = "314.16"
@@ -82,7 +84,7 @@ Public Class ChartTests
                                           oRow.Cells(1).Value = Math.Min(50.0F, (CSng(oRow.Cells(0).Value) - 3) * 6.25F)
                                       Next
                                       f.btnAdd.PerformClick()
-                                      f.lstViewTurbines.Items(0).Selected = True
+                                      f.lstViewTurbines.Items(f.lstViewTurbines.Items.Count - 1).Selected = True
                                       f.btnView.PerformClick()
                                       f.Close()
                                   End Sub)

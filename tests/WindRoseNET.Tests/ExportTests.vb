@@ -36,7 +36,8 @@ Public Class ExportTests
         Dim sKml As String = File.ReadAllText(sFile)
         Assert.Contains("<Polygon>", sKml)
         Assert.Contains("rose.bmp", sKml)
-        Assert.Contains(",7", sKml)
+        ' the sectors stand at the flat heights, the top one at the highest
+        Assert.Contains("12,45,7 ", sKml)
         Assert.True(New FileInfo(Path.Combine(Path.GetDirectoryName(sFile), "rose.bmp")).Length > 0)
     End Sub
 

@@ -27,6 +27,8 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub TurbineFileSavedByTheCatalogueLoadsInWindPower()
+        ' a new catalogue, without the turbines of another test
+        WindRose_NET.My.MyProject.Forms.frmTurbines = Nothing
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "WindRoseNET.Tests", "turbines.trb")
         If File.Exists(sFile) Then File.Delete(sFile)
         WhenShown(Of frmTurbines)(Sub(f)
@@ -59,13 +61,14 @@ Public Class OptionsTests
                                        f.chkUseFile.Checked = True
                                        ChooseFile(sFile)
                                        f.btnLoad.PerformClick()
-                                       sChoice = f.cmbTurbine.Items(f.cmbTurbine.Items.Count - 1)
+                                       sChoice = f.cmbTurbine.Items.Cast(Of String)().FirstOrDefault(Function(x) x = "Acme - AW-50")
                                        f.Close()
                                    End Sub)
         Click(Main.WindPowerToolStripButton)
         Assert.Equal("Acme - AW-50", sChoice)
-        Assert.Equal(23, Turbines(0).iLevels)
-        Assert.Equal(25.0F, Turbines(0).rPower(4))
+        Dim oTurbine As Turbine_Type = Turbines.First(Function(t) t.sModel = "AW-50")
+        Assert.Equal(23, oTurbine.iLevels)
+        Assert.Equal(25.0F, oTurbine.rPower(4))
         Assert.Empty(Messages)
     End Sub
 
