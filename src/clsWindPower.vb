@@ -538,12 +538,12 @@ Public Class clsWindPower
                     ' hours, but every speed still gets a power-in-air entry.
                     If ((m_Speeds(i) >= m_CutIn) And (m_Speeds(i) <= m_CutOut)) Then
                         iIndex = -1
-                        ' Finds the interval (Curve_Speeds(jj), Curve_Speeds(jj+1)] that holds the
-                        ' speed and takes the power at its lower end, without interpolation. The
-                        ' curve speeds must be ascending and cover the whole cut-in to cut-out
-                        ' range for an interval to be found.
+                        ' Finds the interval [Curve_Speeds(jj), Curve_Speeds(jj+1)] that holds the
+                        ' speed, the first one for a speed on a curve point, and takes the power at
+                        ' its lower end, without interpolation. The curve speeds must be ascending
+                        ' and cover the whole cut-in to cut-out range for an interval to be found.
                         For jj = 0 To m_Curve_Couples - 2
-                            If m_Curve_Speeds(jj) < m_Speeds(i) And m_Speeds(i) <= m_Curve_Speeds(jj + 1) Then
+                            If m_Curve_Speeds(jj) <= m_Speeds(i) And m_Speeds(i) <= m_Curve_Speeds(jj + 1) Then
                                 iIndex = jj
                                 Exit For
                             End If

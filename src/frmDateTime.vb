@@ -147,7 +147,9 @@ Public Class frmDateTime
 
 		' These parse with the current culture, as ToString did in FillForm. A value shown with a
 		' comma decimal separator therefore reads back unchanged on the same machine. They are
-		' parsed even when day/night is off, so the boxes must still hold numbers.
+		' parsed even when day/night is off, so the boxes must still hold numbers, within their
+		' ranges.
+		If bCheckInput() = False Then Exit Sub
 		DateTimeFilter.dLongitude = CType(txtLongitude.Text, Double)
 		DateTimeFilter.dLatitude = CType(txtLatitude.Text, Double)
 		DateTimeFilter.dTimeZone = CType(txtTimeZone.Text, Double)

@@ -30,6 +30,7 @@ Partial Friend Class frmMain
         If OpenFileDialog1.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
         sConfigurationFile = OpenFileDialog1.FileName
         If bLoadConfiguration() Then
+            txtZoomFactor.Text = If(Plot.Type = Ptype.WindRose, Scales.rWR, Scales.rData).ToString
             UpdateElements()
         Else
             IssueErrorMessage("Error loading the configuration file " & sConfigurationFile)
@@ -328,7 +329,12 @@ Partial Friend Class frmMain
             ChkVrs.sVersion = sVersionFile(0).Trim
             ChkVrs.sDescription = If(sVersionFile.Length > 1, sVersionFile(1).Trim, String.Empty)
             ChkVrs.bNetError = False
-            frmVersion.ShowDialog()
+            ' Only a newer version than the one running is offered.
+            If New Version(ChkVrs.sVersion) > My.Application.Info.Version Then
+                frmVersion.ShowDialog()
+            Else
+                MessageBox.Show("WindRose PRO is up to date.", "WindRose PRO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
         Catch ex As Exception
             ChkVrs.bNetError = True
             MessageBox.Show("Unable to connect to the web site." & vbCrLf & "Are you connected to the Internet ?", "No Response", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -298,8 +298,11 @@ Partial Friend Class frmMain
             Dim sFileExt As String = DataInfo.sFile.Substring(DataInfo.sFile.LastIndexOf("."))
             sFileExt = sFileExt.ToLower
             ButtonsInitialState()
-            ' Reset so an earlier EPW load does not carry over to another format.
+            ' Reset so an earlier EPW, Excel or ASCII load does not carry over to another format;
+            ' the Excel and ASCII dialogs set their choices again when they read.
             bEPW = False
+            ExcelSelections.bUsed = False
+            ExcelSelections.bUseThirdVariable = False
             Select Case iFileType
                 Case 1
                     DataInfo.bInputFileRead = bLeggiMeteoExcel()

@@ -662,7 +662,7 @@ Partial Friend Class frmMain
                         .FntName = LegendaPlot.sFontName
                         .FntSize = LegendaPlot.iFontSize
                         .FntUnderline = False
-                        .LabelColors = LegendaPlot.lColori
+                        .LabelColors = lLevelColors
                         .LevelCaptions = sLevelCaptions
                         .LevelColors = lLevelColors
                         ' Only the first iLevels + 1 entries of the two arrays are filled.

@@ -355,7 +355,7 @@ Partial Friend Class frmMain
                     sRose = "ROSE" & iRose.ToString
                     For iDirection = 0 To Plot.iDirections - 1
                         Dim rAngoloDXF As Double
-                        rAngoloDXF = 270 + ((iDirection + 1) * rSector) - rDelta
+                        rAngoloDXF = 270 + (iDirection * rSector) + rDelta
                         rRadius = RadiusSum(iDirection) * rZoom * rScale
                         RadiusSum(iDirection) = RadiusSum(iDirection) - rCombinedEvents(iDirection, iInterval)
                         If InnerCircle.bDraw Or Calms.bCircle Then
@@ -364,8 +364,9 @@ Partial Friend Class frmMain
                             ' 500, the wedge ends at 550.
                             rRadius = rCalmsRadius + (rRadius * (rMedMaxValue - rCalmsRadius) / rMedMaxValue)
                         End If
-                        ' DXF arcs run counterclockwise from east. For 16 directions with gaps,
-                        ' direction 0 spans 73.125° to 84.375°, and each following direction moves
+                        ' DXF arcs run counterclockwise from east, so each wedge mirrors the
+                        ' screen's and centres on its direction. For 16 directions with gaps,
+                        ' direction 0 spans 84.375° to 95.625°, and each following direction moves
                         ' 22.5° clockwise.
                         rStart = 90 - (rAngoloDXF - 270)
                         rEnd = rStart + rDirections
@@ -386,7 +387,7 @@ Partial Friend Class frmMain
                 If Plot.bMax Then
                     For iDirection = 0 To Plot.iDirections - 1
                         Dim rAngoloDXF As Double
-                        rAngoloDXF = 270 + ((iDirection + 1) * rSector) - rDelta
+                        rAngoloDXF = 270 + (iDirection * rSector) + rDelta
                         rStart = 90 - (rAngoloDXF - 270)
                         rEnd = rStart + rDirections
                         ' Not scaled by rZoom, which stays 1 for every type but the wind rose.
@@ -396,7 +397,7 @@ Partial Friend Class frmMain
                 If Plot.bMean Then
                     For iDirection = 0 To Plot.iDirections - 1
                         Dim rAngoloDXF As Double
-                        rAngoloDXF = 270 + ((iDirection + 1) * rSector) - rDelta
+                        rAngoloDXF = 270 + (iDirection * rSector) + rDelta
                         rStart = 90 - (rAngoloDXF - 270)
                         rEnd = rStart + rDirections
                         oDXF.DrawSemiCircle("MEAN_WINDS", rCenterX, rCenterY, 0, rAverageSpeed(iDirection) * rScale, rStart, rEnd, 0, -999)
@@ -405,7 +406,7 @@ Partial Friend Class frmMain
                 If Plot.bMin Then
                     For iDirection = 0 To Plot.iDirections - 1
                         Dim rAngoloDXF As Double
-                        rAngoloDXF = 270 + ((iDirection + 1) * rSector) - rDelta
+                        rAngoloDXF = 270 + (iDirection * rSector) + rDelta
                         rStart = 90 - (rAngoloDXF - 270)
                         rEnd = rStart + rDirections
                         oDXF.DrawSemiCircle("MIN_WINDS", rCenterX, rCenterY, 0, rMinimumSpeed(iDirection) * rScale, rStart, rEnd, 0, -999)

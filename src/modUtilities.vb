@@ -481,6 +481,9 @@ Friend Module modUtilities
     ''' </summary>
     Public Sub OpenDocument(sTarget As String)
         If Environment.OSVersion.Platform = PlatformID.Unix Then
+            ' A file path gets the platform's separator; links (http, mailto) hold a colon and
+            ' stay as they are.
+            If Not sTarget.Contains(":") Then sTarget = sTarget.Replace("\"c, Path.DirectorySeparatorChar)
             Process.Start("xdg-open", """" & sTarget & """")
         Else
             Process.Start(sTarget)

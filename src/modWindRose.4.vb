@@ -371,6 +371,9 @@ Partial Module modWindRose
             'lettura terminata con successo
             bLeggiMeteoNMEA = True
 
+            ' NMEA records carry no date.
+            bUseDateTime = False
+
             Exit Function
 
         Catch ex As Exception

@@ -16,6 +16,7 @@ Partial Module modWindRose
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function bLeggiMeteoISD() As Boolean
+        Dim nFile, nDataFile As Short
 
         Try
 
@@ -34,7 +35,7 @@ Partial Module modWindRose
             ' FreeFile is called for the data file only after the log is opened, so the two
             ' handles get different numbers; asking for both before either FileOpen would return
             ' the same number twice.
-            Dim nFile As Short = FreeFile()
+            nFile = FreeFile()
             FileOpen(nFile, sFileISD, OpenMode.Output)
             PrintLine(nFile, "See the bottom lines for calms and variable winds")
             PrintLine(nFile, String.Empty)
@@ -45,7 +46,7 @@ Partial Module modWindRose
             'initialize the variables
             Dim I As Integer = -1
 
-            Dim nDataFile As Short = FreeFile()
+            nDataFile = FreeFile()
             FileOpen(nDataFile, DataInfo.sFile, OpenMode.Input)
 
             While Not EOF(nDataFile)
@@ -247,6 +248,7 @@ Partial Module modWindRose
 
         Catch ex As Exception
 
+            FileClose(nDataFile, nFile)
             ' iValidData is set back to 0 so that records stored before the error are not used,
             ' and the function returns False because the True assignment is never reached.
             IssueErrorMessage("Error reading ISD input file." & ControlChars.CrLf & ex.Message)
@@ -262,6 +264,7 @@ Partial Module modWindRose
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function bLeggiMeteoISD_Lite() As Boolean
+        Dim nFile, nDataFile As Short
 
         Try
 
@@ -275,7 +278,7 @@ Partial Module modWindRose
 
             'write a file with a log info for the ISD Lite format
             Dim sFileISD As Object = ProgramInfo.sApplicationFolder & "isd_lite.txt"
-            Dim nFile As Short = FreeFile()
+            nFile = FreeFile()
             FileOpen(nFile, sFileISD, OpenMode.Output)
             PrintLine(nFile, "See the bottom lines for additional information")
             PrintLine(nFile, String.Empty)
@@ -285,7 +288,7 @@ Partial Module modWindRose
             'initialize the variables
             Dim I As Integer = -1
 
-            Dim nDataFile As Short = FreeFile()
+            nDataFile = FreeFile()
             FileOpen(nDataFile, DataInfo.sFile, OpenMode.Input)
 
             While Not EOF(nDataFile)
@@ -429,6 +432,7 @@ Partial Module modWindRose
 
         Catch ex As Exception
 
+            FileClose(nDataFile, nFile)
             IssueErrorMessage("Error reading ISD Lite input file." & ControlChars.CrLf & ex.Message)
             DataInfo.iValidData = 0
 

@@ -7,8 +7,8 @@ Partial Module modWindRose
 #Region "Reading meter files"
     Public Function bLeggiMeteoASOS1Min() As Boolean
         Dim bRead As Boolean = False
+        Dim xOut, xIn As Short
         Try
-            Dim xOut As Short
             Dim sRecordOut As String
 
             Dim bTimes_OK As Boolean = True
@@ -28,7 +28,7 @@ Partial Module modWindRose
 
             Dim iValidData As Integer = -1
 
-            Dim xIn As Short = FreeFile()
+            xIn = FreeFile()
             FileOpen(xIn, DataInfo.sFile, OpenMode.Input)
             Do Until EOF(xIn)
 
@@ -138,6 +138,7 @@ Partial Module modWindRose
             End If
 
         Catch ex As Exception
+            FileClose(xIn, xOut)
             IssueErrorMessage("Error reading ASOS 1min input file." & vbNewLine & ex.Message)
             DataInfo.iValidData = 0
         End Try
@@ -147,10 +148,10 @@ Partial Module modWindRose
     End Function
     Public Function bLeggiMeteoASOS5Min() As Boolean
         Dim bRead As Boolean = False
+        Dim xOut, xIn As Short
         Try
             Dim iCalmsWS As Integer = 0
             Dim iWDw5p As Integer = 0
-            Dim xOut As Short
             Dim sRecordOut As String
 
             Dim bTimes_OK As Boolean = True
@@ -168,7 +169,7 @@ Partial Module modWindRose
 
             Dim iValidData As Integer = -1
 
-            Dim xIn As Short = FreeFile()
+            xIn = FreeFile()
             FileOpen(xIn, DataInfo.sFile, OpenMode.Input)
             Do Until EOF(xIn)
 
@@ -296,6 +297,7 @@ Partial Module modWindRose
             End If
 
         Catch ex As Exception
+            FileClose(xIn, xOut)
             IssueErrorMessage("Error reading ASOS 5min input file." & vbNewLine & ex.Message)
             DataInfo.iValidData = 0
         End Try
@@ -314,6 +316,7 @@ Partial Module modWindRose
             DateTimeFilter.iYears(0) = DateTimeFilter.iYearMin
             DateTimeFilter.iYears(1) = DateTimeFilter.iYearMax
             bRead = True
+            DateTimeFilter.bTime0023 = True 'ASCII files could store the date in 24 hours period format
         End If
 
         Return bRead

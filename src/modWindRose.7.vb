@@ -422,7 +422,7 @@ Partial Module modWindRose
             End If
 
             If bUseDateTime = True Then
-                ReDim MonthlyDataDistribution(11, 99)
+                ReDim MonthlyDataDistribution(11, 100)
                 For iIndexBeaufort = 0 To 11
                     If nMonthData(iIndexBeaufort) > 0 Then
                         ReDim rSortedSpeed(nMonthData(iIndexBeaufort) - 1)
@@ -431,19 +431,20 @@ Partial Module modWindRose
                         Next nserie
                         Array.Sort(rSortedSpeed)
                         For nserie = 1 To 100
-                            ' This spreads 100 ranks over the month's sorted speeds. With 11
+                            ' This spreads 100 ranks over the month's sorted speeds and stores rank
+                            ' p at index p, as the chart and the Excel sheet read it. With 11
                             ' readings, rank 50 gives CInt(5) = 5, the median, and rank 100 gives
                             ' index 10, the maximum.
                             jj = CInt(0.01 * nserie * (nMonthData(iIndexBeaufort) - 1))
                             jj = Max(jj, 0)
                             jj = Min(jj, nMonthData(iIndexBeaufort) - 1)
-                            MonthlyDataDistribution(iIndexBeaufort, nserie - 1) = rSortedSpeed(jj)
+                            MonthlyDataDistribution(iIndexBeaufort, nserie) = rSortedSpeed(jj)
 
                         Next nserie
                         MonthlyAverage(iIndexBeaufort) = MonthlyAverage(iIndexBeaufort) / nMonthData(iIndexBeaufort)
                     Else
                         For nserie = 1 To 100
-                            MonthlyDataDistribution(iIndexBeaufort, nserie - 1) = 0
+                            MonthlyDataDistribution(iIndexBeaufort, nserie) = 0
                         Next nserie
                         ' -999 marks a month with no readings.
                         MonthlyAverage(iIndexBeaufort) = -999
@@ -487,9 +488,10 @@ Partial Module modWindRose
                 SeparationDistance()
             End If
 
-            ' The typical day is computed only with an active date/time filter. It is written at
-            ' 694 under the same condition.
-            If bUseDateTime = True And DateTimeFilter.bApply = True Then CalculateTypicalDay()
+            ' The typical day is computed whenever the data have dates, since its sums are
+            ' gathered and charted always; the report writes it only with an active date/time
+            ' filter.
+            If bUseDateTime = True Then CalculateTypicalDay()
 
             bAutocorrelationDone = False
 

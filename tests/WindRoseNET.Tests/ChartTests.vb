@@ -59,6 +59,40 @@ Public Class ChartTests
     End Sub
 
     <Fact>
+    Public Sub MonthlyDistributionChartShowsTheQuantilesOfTheMonth()
+        ' 101 January speeds from 1.0 to 11.0: the p % quantile is 1 + p / 10
+        Dim oRecords As New List(Of Object)
+        For i As Integer = 0 To 100
+            oRecords.AddRange({#2021-01-10 01:00#.AddHours(i), 90, 1.0 + i / 10})
+        Next
+        LoadRecords(oRecords.ToArray)
+        Analyse()
+        Dim rJanuary() As Double = Nothing
+        WhenShown(Of frmCharts)(Sub(f)
+                                    rJanuary = f.Chart1.Series(0).Points(0).YValues
+                                    f.Close()
+                                End Sub)
+        Click(Main.MonthlyDistributionToolStripMenuItem1)
+        ' the wick from 5 to 95 %, the body from 25 to 75 %
+        Assert.Equal({1.5, 10.5, 3.5, 8.5}, rJanuary)
+    End Sub
+
+    <Fact>
+    Public Sub TypicalDayChartShowsTheHourlyMeansWithoutADateFilter()
+        LoadRecords(#2021-01-04 05:00#, 90, 2.0, #2021-01-05 05:00#, 90, 4.0)
+        Analyse()
+        Dim rDirections(), rSpeeds() As Double
+        WhenShown(Of frmCharts)(Sub(f)
+                                    rDirections = f.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)).ToArray()
+                                    rSpeeds = f.Chart1.Series(1).Points.Select(Function(p) p.YValues(0)).ToArray()
+                                    f.Close()
+                                End Sub)
+        Click(Main.TypicalDayToolStripMenuItem1)
+        Assert.Equal(90.0, rDirections.Max(), 3)
+        Assert.Equal(3.0, rSpeeds.Max(), 3)
+    End Sub
+
+    <Fact>
     Public Sub PowerCurveChartShowsTheTurbinesCurve()
         ' a new catalogue, without the turbines of another test
         WindRose_NET.My.MyProject.Forms.frmTurbines = Nothing

@@ -66,17 +66,23 @@ Public Class ExportTests
         Assert.True(oEast(1).Geometry.Area > oEast(0).Geometry.Area)
     End Sub
 
-    <Fact>
-    Public Sub DxfRoseStacksTheClassesOfEachSector()
+    ''' <summary>
+    ''' Builds the DXF drawing and saves it as DXF export does after the protection check
+    ''' (btnDXF_Click); returns its lines, trimmed.
+    ''' </summary>
+    Private Function MakeDxf() As String()
         Dim sFile As String = TempFile("rose.dxf")
-        ' DXF builds the drawing, then saves it after the protection check (btnDXF_Click)
         GetType(frmMain).GetMethod("MakeDXF", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, Nothing)
         Main.Timer1.Stop()
         Assert.True(bDXF_Ok)
         CType(GetType(frmMain).GetField("oDXF", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Main), clsDXF).Save(sFile)
+        Return File.ReadAllLines(sFile).Select(Function(l) l.Trim).ToArray()
+    End Function
 
+    <Fact>
+    Public Sub DxfRoseStacksTheClassesOfEachSector()
         ' the arcs of each class layer, one a direction in order
-        Dim sLines() As String = File.ReadAllLines(sFile).Select(Function(l) l.Trim).ToArray()
+        Dim sLines() As String = MakeDxf()
         Dim oArcs As New Dictionary(Of String, List(Of Double))
         For i As Integer = 0 To sLines.Length - 1
             If sLines(i) = "ARC" AndAlso sLines(i + 2).StartsWith("ROSE") Then
@@ -92,6 +98,18 @@ Public Class ExportTests
         ' west: one event in the second class
         Assert.Equal(0.0, oArcs("ROSE1")(12))
         Assert.Equal(rFirst, oArcs("ROSE2")(12), 3)
+    End Sub
+
+    <Fact>
+    Public Sub DxfWedgesWithGapsCentreOnTheirDirections()
+        Plot.bNoSpaces = False
+        Dim sLines() As String = MakeDxf()
+        ' the first arc of the first class is north's, half a sector wide about 90 degrees
+        Dim i As Integer = Enumerable.Range(0, sLines.Length).First(Function(j) sLines(j) = "ARC" AndAlso sLines(j + 2) = "ROSE1")
+        Dim iStart As Integer = Array.IndexOf(sLines, "50", i)
+        Assert.Equal(84.375, CDbl(sLines(iStart + 1)), 3)
+        Assert.Equal("51", sLines(iStart + 2))
+        Assert.Equal(95.625, CDbl(sLines(iStart + 3)), 3)
     End Sub
 
 End Class

@@ -115,6 +115,17 @@ Public Class FormatTests
     End Sub
 
     <Fact>
+    Public Sub NmeaRecordsAnalyseAfterADatedFile()
+        LoadRecords(#2021-01-04 01:00#, 90, 1.0)
+        DataInfo.sFile = TestFile("records.nme", "$WIVWR,270.0,R,8.0,N,4.1,M,14.8,4.0,K", "$WIVWR,090.0,R,8.0,N,4.1,M,14.8,2.0,K")
+        Main.LoadData(15)
+        Analyse()
+
+        Assert.True(bAnalysedCorrectly)
+        Assert.Equal(3.0F, DataInfo.rAverageData, 3)
+    End Sub
+
+    <Fact>
     Public Sub FrequencyFileLoadsAndAnalysesWithItsOwnCounts()
         DataInfo.sFile = TestFile("records.nme", "$WIVWR,,R,8.0,N,4.1,M,14.8,6.0,K", "$WIVWR,090.0,R,8.0,N,4.1,M,14.8,2.0,K")
         Main.LoadData(15)

@@ -46,6 +46,15 @@ Public Class HelpTests
     End Sub
 
     <Fact>
+    Public Sub CheckForUpdatesOffersNoVersionThatIsRunning()
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), "WindRoseNET.Tests")
+        File.WriteAllLines(Path.Combine(sFolder, ChkVrs.sVersionFile), {GetType(frmMain).Assembly.GetName().Version.ToString(), "This version."})
+        ChkVrs.sRemotePath = New Uri(sFolder & Path.DirectorySeparatorChar).AbsoluteUri
+        Click(Main.UpdatesToolStripMenuItem)
+        Assert.Equal({"WindRose PRO is up to date."}, Messages)
+    End Sub
+
+    <Fact>
     Public Sub HelpAndAsciiOutputOpenTheirFiles()
         ' the user guide is the README that the build copies beside the program
         Assert.Equal("README.md", Path.GetFileName(sUserGuideFile))

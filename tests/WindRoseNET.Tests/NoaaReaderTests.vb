@@ -1,11 +1,27 @@
 ''' <summary>
 ''' Load data for the NOAA formats whose readers end by opening their log: each file holds one
 ''' record that the reader counts as invalid, and the load goes through the opener without error.
+''' Each good file is loaded after a file of its format that fails to load.
 ''' </summary>
 Public Class NoaaReaderTests
 
     Public Sub New()
         SetUp()
+    End Sub
+
+    ''' <summary>
+    ''' Loads a file that the reader can't read, then DataInfo.sFile: the failed load must leave
+    ''' neither the data file nor the log open.
+    ''' </summary>
+    Private Sub LoadAfterAFailedLoad(iFileType As Integer)
+        Dim sFile As String = DataInfo.sFile
+        DataInfo.sFile = TestFile("bad.dat", "bad")
+        Main.LoadData(iFileType)
+        Assert.False(DataInfo.bInputFileRead)
+        Assert.Single(Messages)
+        Messages.Clear()
+        DataInfo.sFile = sFile
+        Main.LoadData(iFileType)
     End Sub
 
     Private Sub AssertLoaded(iTotal As Integer, iValid As Integer, sLog As String)
@@ -28,7 +44,7 @@ Public Class NoaaReaderTests
             sRecord("202101010100", "999", "C", "0000"),
             sRecord("202101010200", "090", "N", "9999"))
         Filtering.bDataAbove = True
-        Main.LoadData(11)
+        LoadAfterAFailedLoad(11)
 
         AssertLoaded(3, 2, "isd.txt")
         Assert.Equal(270.0F, DatiMeteo(0).WD)
@@ -44,7 +60,7 @@ Public Class NoaaReaderTests
             "2021 01 01 01   -59   -70 10176   180    32     8 -9999 -9999",
             "2021 01 01 02   -59   -70 10176   090 -9999     8 -9999 -9999")
         Filtering.bDataBelow = True
-        Main.LoadData(12)
+        LoadAfterAFailedLoad(12)
 
         AssertLoaded(3, 2, "isd_lite.txt")
         Assert.Equal(180.0F, DatiMeteo(1).WD)
@@ -60,7 +76,7 @@ Public Class NoaaReaderTests
             sRecord("1" & "0000", "   270    10   275    12"),
             sRecord("1" & "0001", "   M      M     M     M "),
             sRecord("1" & "0002", "   090     4"))
-        Main.LoadData(13)
+        LoadAfterAFailedLoad(13)
 
         AssertLoaded(3, 2, "asos_1min.txt")
         Assert.Equal(270.0F, DatiMeteo(0).WD)
@@ -77,11 +93,38 @@ Public Class NoaaReaderTests
             sRecord("0000", "27010KT"),
             sRecord("0005", "99999KT"),
             sRecord("0010", "09004KT"))
-        Main.LoadData(14)
+        LoadAfterAFailedLoad(14)
 
         AssertLoaded(3, 2, "asos_5min.txt")
         Assert.Equal(90.0F, DatiMeteo(1).WD)
         Assert.Equal(4 * 0.514444F, DatiMeteo(1).WS, 4)
+    End Sub
+
+    <Fact>
+    Public Sub TheLogReachesTheOpenerWithThePlatformsSeparatorAndLinksStayAsTheyAre()
+        ' an opener first on the path that records what it is given
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), "WindRoseNET.Tests", "opener")
+        Dim sOpened As String = Path.Combine(sFolder, "opened.txt")
+        Directory.CreateDirectory(sFolder)
+        File.Delete(sOpened)
+        File.WriteAllText(Path.Combine(sFolder, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & sOpened & """" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(sFolder, "xdg-open")).WaitForExit()
+        Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", sFolder & Path.PathSeparator & sPath)
+        Try
+            DataInfo.sFile = TestFile("records.isl", "2021 01 01 00   -59   -70 10176   270    50     8 -9999 -9999")
+            Main.LoadData(12)
+            Click(Main.EmailToolStripMenuItem)
+            For i As Integer = 1 To 100
+                If File.Exists(sOpened) AndAlso File.ReadAllLines(sOpened).Length = 2 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("PATH", sPath)
+        End Try
+
+        Dim sLog As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Zalronia", "WindRosePRO", "isd_lite.txt")
+        Assert.Equal({"mailto:info@meteo-vendor.example", sLog}, File.ReadAllLines(sOpened).OrderBy(Function(s) s.Length).ToArray())
     End Sub
 
 End Class

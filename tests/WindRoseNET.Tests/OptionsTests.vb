@@ -8,6 +8,7 @@ Public Class OptionsTests
     Public Sub ConfigurationSavedFromTheMenuLoadsBack()
         Plot.iDirections = 360
         Plot.Type = Ptype.Rays
+        Scales.rData = 7.5
         TitoloPlot.Caption = "Station 12"
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "WindRoseNET.Tests", "options.xml")
         If File.Exists(sFile) Then File.Delete(sFile)
@@ -22,7 +23,23 @@ Public Class OptionsTests
         Assert.Equal(360S, Plot.iDirections)
         Assert.Equal(Ptype.Rays, Plot.Type)
         Assert.Equal("Station 12", TitoloPlot.Caption)
+        ' the zoom box shows the loaded scale of the plot type
+        Assert.Equal("7.5", Main.txtZoomFactor.Text)
         Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub DateTimeFilteringRefusesALatitudeOutOfRange()
+        Dim dLatitude As Double = DateTimeFilter.dLatitude
+        WhenShown(Of frmDateTime)(Sub(f)
+                                      f.txtLatitude.Text = "95"
+                                      f.btnOk.PerformClick()
+                                      f.Close()
+                                  End Sub)
+        Click(Main.DateTimeToolStripMenuItem)
+        Assert.Equal(dLatitude, DateTimeFilter.dLatitude)
+        Assert.Single(Messages)
+        Assert.StartsWith("Latitude must be within the interval [-90,+90].", Messages(0))
     End Sub
 
     <Fact>

@@ -38,6 +38,31 @@ Public Class PlotTests
     End Sub
 
     <Fact>
+    Public Sub MinAvgMaxLegendLabelsTakeTheColoursOfTheirSquares()
+        LegendaPlot.bShow = True
+        Plot.bMin = True
+        Plot.bMean = True
+        Plot.bMax = True
+        LegendaPlot.MinColor = New RGB_Tern_str With {.B = 255}
+        LegendaPlot.AveColor = New RGB_Tern_str With {.G = 128}
+        LegendaPlot.MaxColor = New RGB_Tern_str With {.R = 255}
+        ' the speed classes' colours, which this legend does not show
+        For i As Integer = 0 To LegendaPlot.lColori.Length - 1
+            LegendaPlot.lColori(i) = New RGB_Tern_str With {.R = 255, .B = 255}
+        Next
+        Plot.Type = Ptype.MMM
+        Click(Main.DrawToolStripButton)
+
+        Dim bmLegend As Bitmap = CType(Main.picLegend.Image, Bitmap)
+        For x As Integer = 0 To bmLegend.Width - 1
+            For y As Integer = 0 To bmLegend.Height - 1
+                Dim c As Color = bmLegend.GetPixel(x, y)
+                Assert.False(c.R > 200 AndAlso c.B > 200 AndAlso c.G < 100, "magenta at " & x & "," & y)
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ZoomChangesTheScaleAndTheBoxesAreDragged()
         Click(Main.DrawToolStripMenuItem)
         Dim rScale As Single = Scales.rWR

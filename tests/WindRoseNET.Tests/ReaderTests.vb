@@ -58,8 +58,11 @@ Public Class ReaderTests
         Assert.Equal(4.0F, DataInfo.rAverageData, 3)
     End Sub
 
-    <Fact>
-    Public Sub DelimitedAsciiRecordsLoadWithTheChosenDelimiterAndColumns()
+    ''' <summary>
+    ''' Loads a semicolon-delimited file through the ASCII dialog: dates in column 1, speeds in
+    ''' column 2, directions in column 3.
+    ''' </summary>
+    Private Sub LoadAscii()
         DataInfo.sFile = TestFile("records.csv",
             "date;speed;direction",
             "2021-01-04 01:00;2.5;90",
@@ -74,6 +77,11 @@ Public Class ReaderTests
                                  f.btnRead.PerformClick()
                              End Sub)
         Main.LoadData(8)
+    End Sub
+
+    <Fact>
+    Public Sub DelimitedAsciiRecordsLoadWithTheChosenDelimiterAndColumns()
+        LoadAscii()
 
         AssertCounts(3, 2)
         Assert.Equal(270.0F, DatiMeteo(1).WD)
@@ -81,6 +89,21 @@ Public Class ReaderTests
         Assert.True(bUseDateTime)
         Analyse()
         Assert.Equal(3.0F, DataInfo.rAverageData, 3)
+    End Sub
+
+    <Fact>
+    Public Sub AsciiColumnChoicesAreNotReportedForTheNextFile()
+        LoadAscii()
+        LoadRecords(#2021-01-04 01:00#, 90, 1.0)
+        Assert.DoesNotContain("Column with directions", Analyse())
+    End Sub
+
+    <Fact>
+    Public Sub AsciiHoursAreReportedFromMidnightAfterAnAermodLoad()
+        ' AERMOD hours run from 01 to 24
+        LoadRecords(#2021-01-04 01:00#, 90, 1.0)
+        LoadAscii()
+        Assert.Contains("Hours: 00 01 02", Analyse())
     End Sub
 
     <Fact>

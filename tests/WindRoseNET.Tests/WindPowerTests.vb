@@ -47,6 +47,20 @@ Public Class WindPowerTests
     End Sub
 
     <Fact>
+    Public Sub ASpeedOnTheFirstPowerCurvePointIsCounted()
+        ' with the anemometer at hub height the records of 3 m/s are the cut in, the first point
+        Messages.Clear()
+        WhenShown(Of frmWindPower)(Sub(f)
+                                       f.txtAnemometerHeight.Text = "30"
+                                       f.btnOk.PerformClick()
+                                   End Sub)
+        Click(Main.WindPowerToolStripButton)
+        Analyse()
+        Assert.Empty(Messages)
+        Assert.Equal(5, WindPower.iWorkingHours(3))
+    End Sub
+
+    <Fact>
     Public Sub WindPowerChartsShowTheirSeries()
         Messages.Clear()
         For Each oItem As ToolStripMenuItem In {Main.WeibullToolStripMenuItem1, Main.RayleighToolStripMenuItem1, Main.WorkingEventsToolStripMenuItem1}
