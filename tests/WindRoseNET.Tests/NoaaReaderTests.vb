@@ -107,7 +107,7 @@ Public Class NoaaReaderTests
         Dim sOpened As String = Path.Combine(sFolder, "opened.txt")
         Directory.CreateDirectory(sFolder)
         File.Delete(sOpened)
-        File.WriteAllText(Path.Combine(sFolder, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & sOpened & """" & vbLf)
+        File.WriteAllText(Path.Combine(sFolder, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$1"" >> """ & sOpened & """" & vbLf)
         Process.Start("chmod", "+x " & Path.Combine(sFolder, "xdg-open")).WaitForExit()
         Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", sFolder & Path.PathSeparator & sPath)
