@@ -22,6 +22,7 @@ Public Class frmPreviewData
         Dim hFile As Integer
 
         hFile = FreeFile()
+        sString = String.Empty
 
         Try
             Dim sLine As String

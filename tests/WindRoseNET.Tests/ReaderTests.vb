@@ -106,6 +106,32 @@ Public Class ReaderTests
         Assert.Contains("Hours: 00 01 02", Analyse())
     End Sub
 
+    ''' <summary>
+    ''' Shows the ASCII dialog for sFile through Load data, presses Preview and returns what the
+    ''' preview shows.
+    ''' </summary>
+    Private Function PreviewAscii(sFile As String) As String
+        Dim sPreview As String = Nothing
+        DataInfo.sFile = sFile
+        WhenShown(Of frmVEC)(Sub(f)
+                                 WhenShown(Of frmPreviewData)(Sub(p)
+                                                                  sPreview = p.txtPreview.Text
+                                                                  p.btnClose.PerformClick()
+                                                              End Sub)
+                                 f.btnPreview.PerformClick()
+                                 f.btnClose.PerformClick()
+                             End Sub)
+        Main.LoadData(8)
+        Return sPreview
+    End Function
+
+    <Fact>
+    Public Sub AsciiPreviewShowsTheChosenFileAlone()
+        PreviewAscii(TestFile("first.csv", "datetime,wd,ws", "2021-01-04 01:00,90,2.5"))
+        Assert.Equal("datetime,wd,ws" & vbCrLf & "2021-01-04 02:00,180,3.5" & vbCrLf,
+                     PreviewAscii(TestFile("second.csv", "datetime,wd,ws", "2021-01-04 02:00,180,3.5")))
+    End Sub
+
     <Fact>
     Public Sub TD1440RecordsLoadInMetresPerSecond()
         Dim sFill As String = New String(" "c, 25)
