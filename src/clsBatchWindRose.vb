@@ -832,16 +832,15 @@ Class clsBatchWindRose
 
         If m_bCalmsCircle = True Then
 
-            rInnerRadius = CSng(m_MaxRadiusPix * 0.1)
+            rInnerRadius = CSng(rOuterRadius * 0.1)
 
         End If
 
         ' When both circles are enabled, this assignment wins over the calm-circle radius. The
-        ' radius here is based on m_MaxRadiusPix, while the percentage circles base theirs on the
-        ' outer radius.
+        ' radius here is based on the outer radius, as for the percentage circles.
         If m_bInnerCircle_Draw = True Then
 
-            rInnerRadius = CSng(m_MaxRadiusPix * m_rInnerCircle_PercentRadius * 0.01)
+            rInnerRadius = CSng(rOuterRadius * m_rInnerCircle_PercentRadius * 0.01)
 
         End If
 
@@ -874,7 +873,7 @@ Class clsBatchWindRose
             ' If we'd want to plot the percentage circles and the cardinal points
             ' above the rose, we don't plot them now.
 
-            PlotPercentageCircles(mbm, rOuterRadius)
+            If m_PercentCircles Then PlotPercentageCircles(mbm, rOuterRadius)
             PlotCardinalPoints(mbm, rOuterRadius)
 
         End If
@@ -942,15 +941,15 @@ Class clsBatchWindRose
                     ' percentage circle.
                     rEllipseWidth = rRad * m_MaxRadiusPix / m_MaxRadius
 
-                    ' Maps the range 0..m_MaxRadiusPix onto rInnerRadius..m_MaxRadiusPix so that
-                    ' spokes start at the circle's edge. For example, with an inner radius of 30,
-                    ' a maximum of 300 and a raw value of 150, the result is 30 + 150 * 270 / 300
-                    ' = 165.
+                    ' Maps the range 0..rOuterRadius onto rInnerRadius..rOuterRadius, as the
+                    ' percentage circles do, so that spokes start at the circle's edge. For
+                    ' example, with an inner radius of 30, an outer radius of 300 and a raw value
+                    ' of 150, the result is 30 + 150 * 270 / 300 = 165.
                     If m_bInnerCircle_Draw = True Or m_bCalmsCircle = True Then
 
                         ' In this case we need to scale the dimension of the ellipses.
 
-                        rEllipseWidth = rInnerRadius + rEllipseWidth * (m_MaxRadiusPix - rInnerRadius) / m_MaxRadiusPix
+                        rEllipseWidth = rInnerRadius + rEllipseWidth * (rOuterRadius - rInnerRadius) / rOuterRadius
                     End If
 
                     If rEllipseWidth <> 0 Then
@@ -978,11 +977,13 @@ Class clsBatchWindRose
 
                                 gr.DrawPie(pPensOutline, rX, rY, rWidth, rWidth, CSng(dAng1), CSng(dArcWid))
 
+                                pPensOutline.Dispose()
                                 pPensOutline = Nothing
 
                             End If
                         End If
 
+                        brush.Dispose()
                         brush = Nothing
 
                         If m_Debug = True Then
@@ -1053,10 +1054,6 @@ Class clsBatchWindRose
             Dim pPens As New Pen(
                   Color.FromArgb(m_lInnerCircle_BorderColor.R, m_lInnerCircle_BorderColor.G, m_lInnerCircle_BorderColor.B))
 
-            gr.DrawEllipse(pPens, m_CentreX - rInnerRadius, m_CentreY - rInnerRadius, 2 * rInnerRadius, 2 * rInnerRadius)
-
-            pPens = Nothing
-
             Dim InnerCircleColor As Color
             InnerCircleColor = Color.FromArgb(m_lInnerCircle_FillColor.R, m_lInnerCircle_FillColor.G, m_lInnerCircle_FillColor.B)
 
@@ -1069,12 +1066,16 @@ Class clsBatchWindRose
 
             brushInnerCircle = Nothing
 
+            gr.DrawEllipse(pPens, m_CentreX - rInnerRadius, m_CentreY - rInnerRadius, 2 * rInnerRadius, 2 * rInnerRadius)
+
+            pPens = Nothing
+
         End If
 
         ' Drawn after the spokes so that the circles and compass appear on top of them.
         If m_bDrawAbove Then
 
-            PlotPercentageCircles(mbm, rOuterRadius)
+            If m_PercentCircles Then PlotPercentageCircles(mbm, rOuterRadius)
             PlotCardinalPoints(mbm, rOuterRadius)
 
         End If
@@ -1127,7 +1128,7 @@ Class clsBatchWindRose
 
         End If
 
-        If m_ShowLegend = True Then
+        If m_ShowLegend = True AndAlso bmLeg IsNot Nothing Then
             gr.DrawImage(bmLeg, iXul, iTextHeight)
 
         End If
@@ -1162,6 +1163,10 @@ Class clsBatchWindRose
         ' File and FileFormat must be set before plotting. Any save error propagates to the
         ' caller.
         mbm.Save(m_File, m_FileFormat)
+
+        bmLogo.Dispose()
+        gr.Dispose()
+        mbm.Dispose()
 
         mbm = Nothing
 
@@ -1366,6 +1371,7 @@ Class clsBatchWindRose
                     sgDeltaRad = (rMaxRadPix - rInnerRadius) / iInterv
 
                     tmpPerc = m_PercentMaxLabel / iInterv
+                    sgPercTot = tmpPerc
 
                 Else
 
@@ -1409,6 +1415,11 @@ Class clsBatchWindRose
             Next iInterv
 
         End If
+
+        pPens.Dispose()
+        drwFont.Dispose()
+        brs.Dispose()
+        oGraf.Dispose()
 
         pPens = Nothing
 
@@ -1494,6 +1505,7 @@ Class clsBatchWindRose
             oGraf.DrawLine(pPensCard, m_CentreX - ArrCardX, m_CentreY - ArrCardY,
                            m_CentreX + ArrCardX, m_CentreY + ArrCardY)
 
+            pPensCard.Dispose()
             pPensCard = Nothing
 
         End If
@@ -1535,10 +1547,13 @@ Class clsBatchWindRose
 
             Next iCard
 
+            brs.Dispose()
+            drwFont.Dispose()
             brs = Nothing
 
         End If
 
+        oGraf.Dispose()
         oGraf = Nothing
 
     End Sub
