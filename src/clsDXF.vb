@@ -195,7 +195,7 @@ Friend Class clsDXF
 
     Public Sub Save(ByVal sDXFFile As String)
 
-        Dim iLoop As Short
+        Dim iLoop As Integer
         Dim iFile As Short
         Dim sDXFArray() As String
 
@@ -219,6 +219,7 @@ Friend Class clsDXF
             FileClose(iFile)
 
         Catch ex As Exception
+            If iFile <> 0 Then FileClose(iFile)
             MessageBox.Show("Error writing the DXF." + vbNewLine +
                 "Check if the DXF file is already in use.",
                 "WindRose PRO", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -488,7 +489,7 @@ Friend Class clsDXF
         Dim sString As String
 
         sString = "VIEW|  2|" + sViewName +
-                  "| 70|     0| "
+                  "| 70|     0|0|"
 
         m_DXF_Tables = m_DXF_Tables + sString
 
