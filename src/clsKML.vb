@@ -121,7 +121,7 @@ Friend Class clsKML
 
         PrintLine(iFN, "<open>1</open>")
 
-        If m_ShowTitle Then PrintLine(iFN, "<name>" & m_Title & "</name>")
+        If m_ShowTitle Then PrintLine(iFN, "<name>" & System.Security.SecurityElement.Escape(m_Title) & "</name>")
 
         PrintLine(iFN, "<description>" & sDescription & "</description>")
 
@@ -188,7 +188,7 @@ Friend Class clsKML
             If Trim(m_LegendCaptions(iSpeed)) = String.Empty Then
                 PrintLine(iFN, "    <name>Level" & Format(iSpeed, "00") & "</name>")
             Else
-                PrintLine(iFN, "    <name>" & m_LegendCaptions(iSpeed) & "</name>")
+                PrintLine(iFN, "    <name>" & System.Security.SecurityElement.Escape(m_LegendCaptions(iSpeed)) & "</name>")
             End If
 
             ' Must match the "LevNN" ids written by WriteStyles.
@@ -731,9 +731,9 @@ Friend Class clsKML
 
             For iSpeed = 0 To m_iSpeeds - 1
                 m_Radiuses(iDirection) += m_JointOccurrencies(iDirection, iSpeed)
-                ' m_MaxRadiusM only grows here: it becomes the largest of its set value and every
+                ' m_MaxRadius only grows here: it becomes the largest of its previous value and every
                 ' running total.
-                m_MaxRadiusM = CDbl(Math.Max(m_MaxRadiusM, m_Radiuses(iDirection)))
+                m_MaxRadius = Math.Max(m_MaxRadius, m_Radiuses(iDirection))
             Next iSpeed
         Next iDirection
     End Sub

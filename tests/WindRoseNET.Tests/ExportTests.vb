@@ -23,6 +23,7 @@ Public Class ExportTests
         Dim sFile As String = TempFile("rose.kml")
         KMLSettings.dMinFlatHeight = 3
         KMLSettings.dMaxFlatHeight = 7
+        LegendaPlot.Caption(0) = "< 5 m/s"
         MessageAnswer = DialogResult.No
         WhenShown(Of frmKML)(Sub(f)
                                  f.txtKMLFile.Text = sFile
@@ -38,6 +39,10 @@ Public Class ExportTests
         Assert.Contains("rose.bmp", sKml)
         ' the sectors stand at the flat heights, the top one at the highest
         Assert.Contains("12,45,7 ", sKml)
+        ' a caption with a markup character stays well-formed
+        Dim oKml As New Xml.XmlDocument()
+        oKml.LoadXml(sKml)
+        Assert.Contains("<name>&lt; 5 m/s</name>", sKml)
         Assert.True(New FileInfo(Path.Combine(Path.GetDirectoryName(sFile), "rose.bmp")).Length > 0)
     End Sub
 
