@@ -240,11 +240,14 @@ Friend Class clsPicLegend
             For i = m_iLevelsNumber - 1 To 0 Step -1
                 xCoord = m_iMarginX
                 oPen = New Pen(Color.FromArgb(m_lLevelColors(i).R, m_lLevelColors(i).G, m_lLevelColors(i).B))
+                oBrush.Dispose()
                 oBrush = New SolidBrush(Color.FromArgb(m_lLevelColors(i).R, m_lLevelColors(i).G, m_lLevelColors(i).B))
                 ' The outline reaches one pixel further right and down than the fill of the same
                 ' size.
                 gblLeg.DrawRectangle(oPen, xCoord, yCoord, rSquareSize, rSquareSize)
                 gblLeg.FillRectangle(oBrush, xCoord, yCoord, rSquareSize, rSquareSize)
+                oPen.Dispose()
+                oBrush.Dispose()
                 ' For example, a 16 px swatch with DistLab 1.5 puts the caption 24 px right of the
                 ' swatch's left edge.
                 xCoord = xCoord + m_rDistLab * rSquareSize
@@ -262,8 +265,13 @@ Friend Class clsPicLegend
                 gblLeg.DrawString(sCap, oFnt, oBrush, xCoord, yCoord)
                 yCoord = yCoord + rSquareSize
             Next i
+            oBrush.Dispose()
+            oFnt.Dispose()
+            gblLeg.Dispose()
 
+            Dim oOldImage As Image = m_pic.Image
             m_pic.Image = bmpLeg
+            If oOldImage IsNot Nothing Then oOldImage.Dispose()
 
         Catch ex As Exception
             MessageBox.Show("Error plotting legend." & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -284,6 +292,8 @@ Friend Class clsPicLegend
 
         Dim size As SizeF = gr.MeasureString(sValue, fntLeg)
         rGetHeight = size.Height
+        gr.Dispose()
+        bmpsize.Dispose()
 
     End Function
 
@@ -324,6 +334,8 @@ Friend Class clsPicLegend
         ' This extra row covers the half row of spacing under the title. When there is no title it
         ' leaves a blank row at the bottom.
         iHeight = iHeight + rSquareSize
+        g.Dispose()
+        bmp.Dispose()
         g = Nothing
 
         iWidth = iWidth + 2 * m_iMarginX
