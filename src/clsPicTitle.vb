@@ -124,8 +124,13 @@ Friend Class clsPicTitle
             ' No wrapping width is given, so lines break only at line breaks inside the
             ' text.
             gblLeg.DrawString(m_sText, oFnt, oBrush, m_iMarginX, m_iMarginY)
+            gblLeg.Dispose()
+            oBrush.Dispose()
+            oFnt.Dispose()
 
+            Dim oOldImage As Image = m_picTit.Image
             m_picTit.Image = bmpLeg
+            If oOldImage IsNot Nothing Then oOldImage.Dispose()
 
             bmpLeg = Nothing
 
@@ -152,6 +157,8 @@ Friend Class clsPicTitle
         ' 153.6, which becomes 154.
         iWidth = size.Width + 2 * m_iMarginX
         iHeight = size.Height + 2 * m_iMarginY
+        g.Dispose()
+        bmp.Dispose()
         g = Nothing
 
     End Sub
