@@ -117,8 +117,13 @@ Friend Class clsPlotNotes
 
             ' No layout width is given, so the notes break only where the text has line breaks.
             gblNotes.DrawString(m_sText, oFnt, oBrush, m_iMarginX, m_iMarginY)
+            gblNotes.Dispose()
+            oBrush.Dispose()
+            oFnt.Dispose()
 
+            Dim oOldImage As Image = m_pic.Image
             m_pic.Image = bmpNotes
+            If oOldImage IsNot Nothing Then oOldImage.Dispose()
 
             bmpNotes = Nothing
 
@@ -142,6 +147,8 @@ Friend Class clsPlotNotes
         ' The result rounds to a whole pixel. For example, a height of 40.5 plus 2 * 4 gives 48.5,
         ' which becomes 48.
         iHeight = size.Height + 2 * m_iMarginY
+        g.Dispose()
+        bmp.Dispose()
         g = Nothing
 
     End Sub
