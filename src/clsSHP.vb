@@ -158,6 +158,7 @@ Friend Class clsSHP
         Dim CalmsCircleRadius As Single
 
         ReDim m_Radiuses(m_iDirections - 1)
+        m_MaxRadius = 0
         If m_bCalmsCircle Then
             ' Calms are spread evenly over the sectors, so every sector starts at the calm
             ' circle edge: 160 calms over 16 directions gives 10.
@@ -171,8 +172,8 @@ Friend Class clsSHP
             End If
             For j = 0 To m_iSpeeds - 1
                 m_Radiuses(i) = m_Radiuses(i) + m_JointOccurrencies(i, j)
-                ' m_MaxRadius is never reset here, so repeated calls keep the largest value
-                ' seen across all of them.
+                ' m_MaxRadius is reset at the start of each call, so it keeps the largest
+                ' value of this call only.
                 m_MaxRadius = System.Math.Max(m_MaxRadius, m_Radiuses(i))
             Next j
         Next i
