@@ -994,10 +994,10 @@ Friend Class clsWindRose
                         If m_bOutline Then
                             Dim BorderPen As New Pen(Color.FromArgb(m_OutlineColor.R, m_OutlineColor.G, m_OutlineColor.B), CSng(m_OutlineWidth))
                             g.DrawPie(BorderPen, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(dAngle), CSng(rArcAngle))
-                            BorderPen = Nothing
+                            BorderPen.Dispose()
                         End If
                     End If
-                    FillColor = Nothing
+                    FillColor.Dispose()
                     ' Records the radius and start angle per speed and direction even when nothing
                     ' was drawn. Directions with a zero total skip this and keep earlier values.
                     ' The arrays must be sized at least (m_iSpeeds, m_iDirections) through
@@ -1038,13 +1038,13 @@ Friend Class clsWindRose
         If m_bInnerCircle_Draw Then
             Dim InnerCircleBorderColor As Color = Color.FromArgb(m_lInnerCircle_BorderColor.R, m_lInnerCircle_BorderColor.G, m_lInnerCircle_BorderColor.B)
             Dim InnerBorderPen As Pen = New Pen(InnerCircleBorderColor)
-            g.DrawEllipse(InnerBorderPen, m_CentreX - rInnerRadius, m_CentreY - rInnerRadius, 2 * rInnerRadius, 2 * rInnerRadius)
-            InnerBorderPen = Nothing
             ''Specifiche colore riempimento
             Dim InnerCircleFillColor As Color = Color.FromArgb(m_lInnerCircle_FillColor.R, m_lInnerCircle_FillColor.G, m_lInnerCircle_FillColor.B)
             Dim InnerFillColor As SolidBrush = New SolidBrush(InnerCircleFillColor)
             g.FillEllipse(InnerFillColor, m_CentreX - rInnerRadius, m_CentreY - rInnerRadius, 2 * rInnerRadius, 2 * rInnerRadius)
             InnerFillColor = Nothing
+            g.DrawEllipse(InnerBorderPen, m_CentreX - rInnerRadius, m_CentreY - rInnerRadius, 2 * rInnerRadius, 2 * rInnerRadius)
+            InnerBorderPen = Nothing
         End If
 
         If m_bDrawAbove = True Then
@@ -1053,7 +1053,7 @@ Friend Class clsWindRose
             End If
             PlotCardinalPoints()
         End If
-        g = Nothing
+        g.Dispose()
     End Sub
 
     ''' <summary>
@@ -1172,12 +1172,12 @@ Friend Class clsWindRose
 
                     g.FillPie(FillColor, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(ArcInitAngle), CSng(rArcAngle))
 
-                    FillColor = Nothing
+                    FillColor.Dispose()
 
                     If m_bOutline Then
                         Dim BorderPen As New Pen(Color.FromArgb(m_OutlineColor.R, m_OutlineColor.G, m_OutlineColor.B), CSng(m_OutlineWidth))
                         g.DrawPie(BorderPen, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(ArcInitAngle), CSng(rArcAngle))
-                        BorderPen = Nothing
+                        BorderPen.Dispose()
                     End If
 
                 End If
@@ -1200,12 +1200,12 @@ Friend Class clsWindRose
 
                     g.FillPie(FillColor, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(ArcInitAngle), CSng(rArcAngle))
 
-                    FillColor = Nothing
+                    FillColor.Dispose()
 
                     If m_bOutline Then
                         Dim BorderPen As New Pen(Color.FromArgb(m_OutlineColor.R, m_OutlineColor.G, m_OutlineColor.B), CSng(m_OutlineWidth))
                         g.DrawPie(BorderPen, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(ArcInitAngle), CSng(rArcAngle))
-                        BorderPen = Nothing
+                        BorderPen.Dispose()
                     End If
 
                 End If
@@ -1229,12 +1229,12 @@ Friend Class clsWindRose
 
                     g.FillPie(FillColor, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(ArcInitAngle), CSng(rArcAngle))
 
-                    FillColor = Nothing
+                    FillColor.Dispose()
 
                     If m_bOutline Then
                         Dim BorderPen As New Pen(Color.FromArgb(m_OutlineColor.R, m_OutlineColor.G, m_OutlineColor.B), CSng(m_OutlineWidth))
                         g.DrawPie(BorderPen, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(ArcInitAngle), CSng(rArcAngle))
-                        BorderPen = Nothing
+                        BorderPen.Dispose()
                     End If
 
                 End If
@@ -1257,12 +1257,12 @@ Friend Class clsWindRose
 
                     g.FillPie(FillColor, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(ArcInitAngle), CSng(rArcAngle))
 
-                    FillColor = Nothing
+                    FillColor.Dispose()
 
                     If m_bOutline Then
                         Dim BorderPen As New Pen(Color.FromArgb(m_OutlineColor.R, m_OutlineColor.G, m_OutlineColor.B), CSng(m_OutlineWidth))
                         g.DrawPie(BorderPen, rCircleCentreX, rCircleCentreY, rCircleRadius, rCircleRadius, CSng(ArcInitAngle), CSng(rArcAngle))
-                        BorderPen = Nothing
+                        BorderPen.Dispose()
                     End If
                 End If
             End If
@@ -1279,7 +1279,7 @@ Friend Class clsWindRose
             PlotCardinalPoints()
         End If
 
-        g = Nothing
+        g.Dispose()
 
         If m_bUseFixedSize = True Then 'non uso il raggio massimo 
             m_EnableZoomOut = False
@@ -1387,16 +1387,18 @@ Friend Class clsWindRose
                     If m_PointFill Then
                         Dim FillColor As SolidBrush = New SolidBrush(Color.FromArgb(m_WindColors(ws).R, m_WindColors(ws).G, m_WindColors(ws).B))
                         g.FillEllipse(FillColor, DataXdata, DataYdata, CSng(MarkerSize), CSng(MarkerSize))
-                        FillColor = Nothing
+                        FillColor.Dispose()
                     Else
                         cPen = New Pen(Color.FromArgb(m_WindColors(ws).R, m_WindColors(ws).G, m_WindColors(ws).B))
                         g.DrawEllipse(cPen, DataXdata, DataYdata, CSng(MarkerSize), CSng(MarkerSize))
+                        cPen.Dispose()
                     End If
                 End If
 
                 If m_Spaghetti Then
                     cPen = New Pen(Color.FromArgb(m_WindColors(ws).R, m_WindColors(ws).G, m_WindColors(ws).B))
                     g.DrawLine(cPen, CSng(m_CentreX), CSng(m_CentreY), DataXPos, DataYPos)
+                    cPen.Dispose()
                 End If
 
                 ' Distance in pixels of the plotted point from the centre, used only for the zoom
@@ -1415,7 +1417,7 @@ Friend Class clsWindRose
 
         cPen = Nothing
 
-        g = Nothing
+        g.Dispose()
 
         If m_bUseFixedSize = True Then 'non uso il raggio massimo 
             m_EnableZoomOut = False
@@ -1590,9 +1592,10 @@ Friend Class clsWindRose
             Next i
         End If
 
-        CirclePen = Nothing
-        g = Nothing
-        FontBrush1 = Nothing
+        CirclePen.Dispose()
+        g.Dispose()
+        FontBrush1.Dispose()
+        Font1.Dispose()
 
 
     End Sub
@@ -1643,7 +1646,7 @@ Friend Class clsWindRose
             g.DrawLine(cPen, CInt(m_CentreX), m_CentreY - m_MaxRadiusPix, CInt(m_CentreX), m_CentreY + m_MaxRadiusPix)
             g.DrawLine(cPen, m_CentreX - rLineX, m_CentreY + rLineY, m_CentreX + rLineX, m_CentreY - rLineY)
             g.DrawLine(cPen, m_CentreX - rLineX, m_CentreY - rLineY, m_CentreX + rLineX, m_CentreY + rLineY)
-            cPen = Nothing
+            cPen.Dispose()
         End If
 
         'Punti cardinali
@@ -1680,10 +1683,11 @@ Friend Class clsWindRose
                 Dim ty As Single = CSng(m_CentreY + m_MaxRadiusPix * Math.Sin(Angle) - strSize.Height / 2)
                 g.DrawString(m_CardinalLabels(i), Font1, FontBrush1, tx, ty)
             Next i
-            FontBrush1 = Nothing
+            FontBrush1.Dispose()
+            Font1.Dispose()
         End If
 
-        g = Nothing
+        g.Dispose()
     End Sub
     Private Sub SortAngles(ByRef rAng1 As Double, ByRef rAng2 As Double, ByRef dDelta As Double)
         rAng1 = rAng1
