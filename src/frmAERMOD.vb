@@ -81,8 +81,8 @@ Friend Class frmAERMOD
     End Sub
 
     Private Sub bLeggiAERMOD()
+        Dim idx As Short = 0
         Try
-            Dim idx As Short
             Dim WD, WS As Single
             Dim sNumYear, sInRead As String
             Dim sInData() As String
@@ -215,6 +215,7 @@ Friend Class frmAERMOD
             lblRecord.Visible = False
 
         Catch ex As Exception
+            If idx > 0 Then FileClose(idx)
             System.Windows.Forms.Cursor.Current = Cursors.Default
             IssueErrorMessage("Invalid AERMOD meteo file format." & vbCrLf & _
                 "Data will be not loaded." & vbCrLf & _
