@@ -59,6 +59,8 @@ Public Class frmAbout
         rtxtCredits.SelectionFont = boldFontStyle
         rtxtCredits.SelectionStart = rtxtCredits.Find("Microsoft Chart Controls for Microsoft .NET Framework 3.5")
         rtxtCredits.SelectionFont = boldFontStyle
+        ' The text box draws with the font for as long as the form is open.
+        AddHandler Me.FormClosed, Sub() boldFontStyle.Dispose()
 
         rtxtCredits.ReadOnly = True
 
