@@ -97,6 +97,7 @@ Public Class frmCALMET
     btnClose.Enabled = False
     btnRead.Enabled = False
     cmbVariable.Enabled = False
+    cmbStation.Enabled = False
 
     ReadCALMETSurface()
 
