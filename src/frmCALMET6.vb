@@ -82,6 +82,7 @@ Public Class frmCALMET6
         ' Disabled before reading so a click during DoEvents cannot start a second read.
         btnRead.Enabled = False
         cmbVariable.Enabled = False
+        cmbStation.Enabled = False
 
         ReadCALMET6Surface()
 
@@ -174,7 +175,11 @@ Public Class frmCALMET6
                     iSkip += 1
                     Dim sDateString As String = sDateStringProcessed6(sLine)
 
-                    If sDateString = String.Empty Then Return sRetVal
+                    If sDateString = String.Empty Then
+                        FileClose(iFnum)
+                        btnRead.Enabled = False
+                        Return sRetVal
+                    End If
                     sRecord = sRecord & sDateString
 
                 Else
@@ -261,7 +266,11 @@ Public Class frmCALMET6
                     iSkip += 1
                     Dim sDateString As String = sDateStringProcessed6(sLine)
 
-                    If sDateString = String.Empty Then Return sRetVal
+                    If sDateString = String.Empty Then
+                        FileClose(iFnum)
+                        btnRead.Enabled = False
+                        Return sRetVal
+                    End If
 
                     sRecord = sRecord & sDateString
 
