@@ -18,7 +18,7 @@ Public Class frmChartPowerCurve
     ''' </summary>
     Private m_Options As PowerChartOptions
     Private rMinX As Single = 1000000000000000000000000000000.0F      'minimum value for the X axis
-    Private rMaxX As Single = -rMinY                 'maximum value for the X axis
+    Private rMaxX As Single = -rMinX                 'maximum value for the X axis
     Private rMinY As Single = 1000000000000000000000000000000.0F      'minimum value for the Y axis
     Private rMaxY As Single = -rMinY                 'maximum value for the Y axis
     Private rMinY2 As Single = 1000000000000000000000000000000.0F     'minimum value for the Y2 axis
