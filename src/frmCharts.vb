@@ -473,8 +473,8 @@ Public Class frmCharts
                 ' Here the 5% and 95% quantiles form the wick and the 25% and 75% quantiles form
                 ' the body. MonthlyDataDistribution is indexed (month 0-11, percent).
                 Dim dPoint(3) As Double
-                dPoint(0) = MonthlyDataDistribution(i, 5) 'quantile 05%
-                dPoint(1) = MonthlyDataDistribution(i, 95) 'quantile 95%
+                dPoint(0) = MonthlyDataDistribution(i, 95) 'quantile 95%
+                dPoint(1) = MonthlyDataDistribution(i, 5) 'quantile 05%
                 dPoint(2) = MonthlyDataDistribution(i, 25) 'quantile 25%
                 dPoint(3) = MonthlyDataDistribution(i, 75) 'quantile 75%
 
@@ -1044,6 +1044,10 @@ Public Class frmCharts
         If ChartOptions(ChartType).bHasY2Series Then
             If m_Options.Y2SeriesName.Trim = String.Empty Then
                 Call MessageBox.Show("Y2 Series: Specify a valid name.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Function
+            End If
+            If m_Options.Y2SeriesName = m_Options.YSeriesName Then
+                Call MessageBox.Show("Y2 Series: Name must differ from the Y series name.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Function
             End If
             If m_Options.Y2SeriesLabelShow Then

@@ -55,7 +55,7 @@ Public Class ChartTests
         Assert.Equal(24, oCharts(CHtype.TypicalDay).Length)
         Assert.Equal(100.0 * rCountsInterval(1) / DataInfo.iFilteredData, oCharts(CHtype.DataColumn)(1)(0), 3)
         Assert.Equal(12, oCharts(CHtype.MonthlyDistribution).Length)
-        Assert.Equal(MonthlyDataDistribution(0, 95), oCharts(CHtype.MonthlyDistribution)(0)(1))
+        Assert.Equal(MonthlyDataDistribution(0, 95), oCharts(CHtype.MonthlyDistribution)(0)(0))
     End Sub
 
     <Fact>
@@ -73,8 +73,8 @@ Public Class ChartTests
                                     f.Close()
                                 End Sub)
         Click(Main.MonthlyDistributionToolStripMenuItem1)
-        ' the wick from 5 to 95 %, the body from 25 to 75 %
-        Assert.Equal({1.5, 10.5, 3.5, 8.5}, rJanuary)
+        ' the wick from 95 down to 5 %, the body from 25 to 75 %
+        Assert.Equal({10.5, 1.5, 3.5, 8.5}, rJanuary)
     End Sub
 
     <Fact>
