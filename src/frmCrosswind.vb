@@ -1,11 +1,13 @@
 Public Class frmCrosswind
     Private errPrv As New ErrorProvider
+    Private bUseOnLoad As Boolean
 
     ''' <summary>
     ''' FillForm runs before the error provider is set up, so any marker it leaves is cleared on the
     ''' next line.
     ''' </summary>
     Private Sub frmCrosswind_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        bUseOnLoad = CrossWind.bUse
         FillForm()
         errPrv.BlinkStyle = ErrorBlinkStyle.NeverBlink
         errPrv.Clear()
@@ -58,6 +60,7 @@ Public Class frmCrosswind
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         If chkCrossWind.Checked = False Then
             Me.Close()
+            Exit Sub
         End If
         ' Stored before validation because bCheckInput reads CrossWind.bSingleRunway to decide
         ' whether the orientation box is checked.
@@ -120,6 +123,7 @@ Public Class frmCrosswind
     End Function
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
+        CrossWind.bUse = bUseOnLoad
         Me.Close()
     End Sub
 
