@@ -116,8 +116,13 @@ Public Class frmDateTime
 		' the range check, so it holds the new pair even when the check fails. iYearMin and
 		' iYearMax change only after the check passes. Equal years pass, for example 2010 to 2010
 		' keeps a single year.
-		DateTimeFilter.iYears(0) = CType(txtYearFrom.Text, Short)
-		DateTimeFilter.iYears(1) = CType(txtYearTo.Text, Short)
+		Try
+			DateTimeFilter.iYears(0) = CType(txtYearFrom.Text, Short)
+			DateTimeFilter.iYears(1) = CType(txtYearTo.Text, Short)
+		Catch ex As Exception
+			Call IssueErrorMessage("Error applying date/time filters." & vbNewLine & "Years must be whole numbers." & vbNewLine & ex.Message)
+			Exit Sub
+		End Try
 
 		' Check values
 		If DateTimeFilter.iYears(0) > DateTimeFilter.iYears(1) Then
@@ -149,10 +154,15 @@ Public Class frmDateTime
 		' comma decimal separator therefore reads back unchanged on the same machine. They are
 		' parsed even when day/night is off, so the boxes must still hold numbers, within their
 		' ranges.
-		If bCheckInput() = False Then Exit Sub
-		DateTimeFilter.dLongitude = CType(txtLongitude.Text, Double)
-		DateTimeFilter.dLatitude = CType(txtLatitude.Text, Double)
-		DateTimeFilter.dTimeZone = CType(txtTimeZone.Text, Double)
+		Try
+			If bCheckInput() = False Then Exit Sub
+			DateTimeFilter.dLongitude = CType(txtLongitude.Text, Double)
+			DateTimeFilter.dLatitude = CType(txtLatitude.Text, Double)
+			DateTimeFilter.dTimeZone = CType(txtTimeZone.Text, Double)
+		Catch ex As Exception
+			Call IssueErrorMessage("Error applying date/time filters." & vbNewLine & "Longitude, latitude and time zone must be numbers." & vbNewLine & ex.Message)
+			Exit Sub
+		End Try
 
 		If chkDayNight.CheckState = System.Windows.Forms.CheckState.Checked Then
 			DateTimeFilter.bDayNight = True

@@ -43,6 +43,22 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub DateTimeFilteringRefusesAYearOrALongitudeThatIsNoNumber()
+        WhenShown(Of frmDateTime)(Sub(f)
+                                      Dim sYear As String = f.txtYearFrom.Text
+                                      f.txtYearFrom.Text = String.Empty
+                                      f.btnOk.PerformClick()
+                                      f.txtYearFrom.Text = sYear
+                                      f.txtLongitude.Text = "-"
+                                      f.btnOk.PerformClick()
+                                      f.Close()
+                                  End Sub)
+        Click(Main.DateTimeToolStripMenuItem)
+        Assert.Equal(2, Messages.Count)
+        Assert.All(Messages, Sub(m) Assert.StartsWith("Error applying date/time filters.", m))
+    End Sub
+
+    <Fact>
     Public Sub TurbineFileSavedByTheCatalogueLoadsInWindPower()
         ' a new catalogue, without the turbines of another test
         WindRose_NET.My.MyProject.Forms.frmTurbines = Nothing
