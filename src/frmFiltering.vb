@@ -93,8 +93,8 @@ Public Class frmFiltering
         If bCheckInput() Then
             If chkFilterDirectionBelow.CheckState = CheckState.Checked Then
                 Filtering.bDirectionBelow = True
-                ' CSng can rely on non-blank text here because bCheckInput rejects a checked box
-                ' whose text is blank.
+                ' CSng can rely on numeric text here because bCheckInput rejects a checked box
+                ' whose text is not a number.
                 Filtering.rDirectionBelow = CSng(txtFilterDirectionBelow.Text)
             Else
                 Filtering.bDirectionBelow = False
@@ -160,21 +160,21 @@ Public Class frmFiltering
     Private Function bCheckInput() As Boolean
         bCheckInput = False
 
-        ' The blank-value checks come before the comparisons below, so CSng never receives an
-        ' empty threshold.
-        If chkFilterDirectionBelow.CheckState = CheckState.Checked And Trim(txtFilterDirectionBelow.Text) = String.Empty Then
+        ' The number checks come before the comparisons below, so CSng never receives a
+        ' threshold that is not a number.
+        If chkFilterDirectionBelow.CheckState = CheckState.Checked And Not IsNumeric(txtFilterDirectionBelow.Text) Then
             txtIssueError(txtFilterDirectionBelow, "Insert a value for the threshold below which directions must be filtered.")
-        ElseIf chkFilterDirectionAbove.CheckState = CheckState.Checked And Trim(txtFilterDirectionAbove.Text) = String.Empty Then
+        ElseIf chkFilterDirectionAbove.CheckState = CheckState.Checked And Not IsNumeric(txtFilterDirectionAbove.Text) Then
             txtIssueError(txtFilterDirectionAbove, "Insert a value for the threshold above which directions must be filtered.")
-        ElseIf chkFilterDataAbove.CheckState = CheckState.Checked And Trim(txtFilterDataAbove.Text) = String.Empty Then
+        ElseIf chkFilterDataAbove.CheckState = CheckState.Checked And Not IsNumeric(txtFilterDataAbove.Text) Then
             txtIssueError(txtFilterDataAbove, "Insert a value for the threshold above which data must be filtered.")
-        ElseIf chkFilterDataBelow.CheckState = CheckState.Checked And Trim(txtFilterDataBelow.Text) = String.Empty Then
+        ElseIf chkFilterDataBelow.CheckState = CheckState.Checked And Not IsNumeric(txtFilterDataBelow.Text) Then
             txtIssueError(txtFilterDataBelow, "Insert a value for the threshold below which data must be filtered.")
-        ElseIf chkFilterDataAbove.CheckState = CheckState.Checked And Trim(txtFilterDataAbove.Text) = String.Empty Then
+        ElseIf chkFilterDataAbove.CheckState = CheckState.Checked And Not IsNumeric(txtFilterDataAbove.Text) Then
             txtIssueError(txtFilterDataAbove, "Insert a value for the threshold above which data must be filtered.")
-        ElseIf chkFilterThirdVariableBelow.CheckState = CheckState.Checked And Trim(txtFilterThirdVariableBelow.Text) = String.Empty Then
+        ElseIf chkFilterThirdVariableBelow.CheckState = CheckState.Checked And Not IsNumeric(txtFilterThirdVariableBelow.Text) Then
             txtIssueError(txtFilterThirdVariableBelow, "Insert a value for the threshold below which third variable must be filtered.")
-        ElseIf chkFilterThirdVariableAbove.CheckState = CheckState.Checked And Trim(txtFilterThirdVariableAbove.Text) = String.Empty Then
+        ElseIf chkFilterThirdVariableAbove.CheckState = CheckState.Checked And Not IsNumeric(txtFilterThirdVariableAbove.Text) Then
             txtIssueError(txtFilterThirdVariableAbove, "Insert a value for the threshold above which third variable must be filtered.")
         ElseIf chkFilterDirectionBelow.CheckState = CheckState.Checked And chkFilterDirectionAbove.CheckState = CheckState.Checked AndAlso CSng(txtFilterDirectionBelow.Text) >= CSng(txtFilterDirectionAbove.Text) Then
             txtIssueError(txtFilterDirectionBelow, "Filtering criteria for directions is not valid." & vbNewLine & "All the data are going to be filtered.")
