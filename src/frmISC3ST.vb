@@ -90,8 +90,8 @@ Friend Class frmISC3ST
     End Sub
 
     Private Sub LeggiISC3ST_Free()
+        Dim fd As Short = 0
         Try
-            Dim fd As Short
             Dim Line As String
             Dim nFields As Short
             Dim iIndex, iRecord, iRecordUsed As Integer
@@ -214,6 +214,7 @@ Friend Class frmISC3ST
         Catch ex As Exception
             Cursor.Current = System.Windows.Forms.Cursors.Default
             IssueErrorMessage("Invalid ISC3ST meteo FREE file format." & vbCrLf & "Data will be not loaded." & vbCrLf & "See the user's guide for the correct file format." & vbCrLf & ex.Message)
+            If fd <> 0 Then FileClose(fd)
             DataInfo.iValidData = 0
             lblRecord.Visible = False
         End Try
@@ -222,8 +223,8 @@ Friend Class frmISC3ST
     Private Sub LeggiISC3ST_Card()
         ' iRecord is declared outside Try so the Catch block can report which record failed.
         Dim iRecord As Integer
+        Dim fd As Short = 0
         Try
-            Dim fd As Short
             Dim Line As String
             Dim iIndex, iRecordUsed As Integer
             Dim rData, rDir As Single
@@ -328,6 +329,7 @@ Friend Class frmISC3ST
             End If
             sMessage = sMessage & "Data will be not loaded." & vbCrLf & "See the user's guide for the correct file format."
             IssueErrorMessage(sMessage)
+            If fd <> 0 Then FileClose(fd)
             DataInfo.iValidData = 0
             lblRecord.Visible = False
         End Try
