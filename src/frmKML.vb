@@ -170,8 +170,9 @@ Friend Class frmKML
     ''' <summary>
     ''' Returns True only when no check below assigned sMsg. sMsg serves only as a flag: each
     ''' failing field gets its own message through errPrv, and a later failure overwrites sMsg. Each
-    ''' Dim D As Single = ...Text is an implicit conversion. Text that is not a number throws here
-    ''' instead of marking the field, and the exception is not caught in this function.
+    ''' Dim D As Single = ...Text is an implicit conversion. Outside the height boxes, text that is
+    ''' not a number throws here instead of marking the field, and the exception is not caught in
+    ''' this function.
     ''' </summary>
     Public Function bCheckInput() As Boolean
         Dim sMsg As String = Nothing
@@ -333,7 +334,7 @@ Friend Class frmKML
         ' With a flat rose the height boxes are disabled and not checked. AssignVariables treats
         ' blanks there as 0.
         If Not chkConstantHeight.Checked Then
-            If txtMinHeight.Text.Trim = String.Empty Then
+            If Not IsNumeric(txtMinHeight.Text) Then
                 sMsg = "Insert the minimum height of the wind rose."
                 errPrv.SetError(txtMinHeight, sMsg)
             Else
@@ -346,8 +347,8 @@ Friend Class frmKML
             ' When the minimum is blank, the maximum is compared against 0. A maximum equal to the
             ' minimum passes, because only D < dMinHeight is rejected.
             Dim dMinHeight As Double = 0
-            If txtMinHeight.Text.Trim <> String.Empty Then dMinHeight = txtMinHeight.Text
-            If txtMaxHeight.Text.Trim = String.Empty Then
+            If IsNumeric(txtMinHeight.Text) Then dMinHeight = txtMinHeight.Text
+            If Not IsNumeric(txtMaxHeight.Text) Then
                 sMsg = "Insert the maximum height of the wind rose." & vbCrLf & "Must be greater than the minimum height."
                 errPrv.SetError(txtMaxHeight, sMsg)
             Else
@@ -371,10 +372,10 @@ Friend Class frmKML
             End If
         End If
 
-        ' Width is range-checked only for Outline, and opacity only for Fill. With Fill and
-        ' outline neither is checked. Blanks are filled with the defaults 1 and 100, so
+        ' Width is range-checked for Outline and for Fill and outline, and opacity for Fill and
+        ' for Fill and outline. Blanks are filled with the defaults 1 and 100, so
         ' AssignVariables can convert them.
-        If optOutline.Checked Then
+        If optOutline.Checked Or optFillAndOutline.Checked Then
             If txtLineWidth.Text.Trim = String.Empty Then
                 sMsg = "Insert the line width in pixels (>=1)."
                 errPrv.SetError(txtLineWidth, sMsg)
@@ -389,7 +390,7 @@ Friend Class frmKML
             If Trim(txtLineWidth.Text) = String.Empty Then txtLineWidth.Text = "1"
         End If
 
-        If optFill.Checked Then
+        If optFill.Checked Or optFillAndOutline.Checked Then
             If txtOpacity.Text.Trim = String.Empty Then
                 sMsg = "Insert the opacity (0 opaque - 100 transparent)."
                 errPrv.SetError(txtOpacity, sMsg)
