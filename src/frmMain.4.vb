@@ -230,7 +230,9 @@ Partial Friend Class frmMain
                 ' This is a fresh white bitmap the size of the picture box. The rose draws into
                 ' it, not into the box directly.
                 Dim bmpPB As Bitmap = New Bitmap(iWidth, iHeight, Imaging.PixelFormat.Format32bppArgb)
-                Graphics.FromImage(bmpPB).Clear(Color.White)
+                Using gClear As Graphics = Graphics.FromImage(bmpPB)
+                    gClear.Clear(Color.White)
+                End Using
                 .Img = bmpPB
                 .PicWR = pic ' picture box
 
@@ -577,7 +579,10 @@ Partial Friend Class frmMain
                 Next j
             Next i
 
+            Dim imgReplaced As System.Drawing.Image = pic.Image
             pic.Image = bmpRose
+            If imgReplaced IsNot Nothing Then imgReplaced.Dispose()
+            bmpProtection.Dispose()
 
             ' default cursor
             Cursor.Current = Cursors.Default
@@ -917,7 +922,13 @@ Partial Friend Class frmMain
                     Exit Sub
                 End If
                 ' display user logo 
-                picLogo.Image = System.Drawing.Image.FromFile(Logo.sFile)
+                Dim imgOldLogo As System.Drawing.Image = picLogo.Image
+                Using fsLogo As New FileStream(Logo.sFile, FileMode.Open, FileAccess.Read)
+                    Using imgFile As System.Drawing.Image = System.Drawing.Image.FromStream(fsLogo)
+                        picLogo.Image = New Bitmap(imgFile)
+                    End Using
+                End Using
+                If imgOldLogo IsNot Nothing Then imgOldLogo.Dispose()
                 ' AutoSize resizes the picture box to the logo's own size.
                 picLogo.SizeMode = PictureBoxSizeMode.AutoSize
                 ' show 
