@@ -21,6 +21,9 @@ Partial Friend Class frmMain
     ''' </summary>
     Private bDeleteNotesAnalysing As Boolean 'controllo inserimento note durante calcolo e creazione grafico
 
+    Private pPrinterSettings As New PrinterSettings
+    Private pPageSettings As New PageSettings(pPrinterSettings)
+
     Private Sub picTitle_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTitle.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
             frmTitle.ShowDialog() 'selezionato per modificare il testo del titolo
@@ -219,8 +222,8 @@ Partial Friend Class frmMain
     Private Sub DoPageSetup()
         Try
             With New PageSetupDialog
-                ' Each call builds a new PrintDocument, so settings chosen here stay with this
-                ' document only.
+                ' Each call builds a new PrintDocument, but it shares the form's page and printer
+                ' settings, so settings chosen here carry over to preview and print.
                 .Document = PreparePrintDocument()
                 .ShowDialog()
             End With
@@ -238,23 +241,27 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub ShowPreview()
-        With New PrintPreviewDialog
-            .Document = PreparePrintDocument()
-            ' The preview opens maximized so the whole page is readable.
-            .WindowState = FormWindowState.Maximized
-            .ShowDialog()
-        End With
+        Using ppd As New PrintPreviewDialog
+            With ppd
+                .Document = PreparePrintDocument()
+                ' The preview opens maximized so the whole page is readable.
+                .WindowState = FormWindowState.Maximized
+                .ShowDialog()
+            End With
+        End Using
     End Sub
 
     Private Sub SelectPrinterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectPrinterToolStripMenuItem.Click
         Dim pd As PrintDialog
         pd = New PrintDialog()
+        pd.PrinterSettings = pPrinterSettings
         pd.ShowDialog()
     End Sub
 
     Private Sub SelectPrinterToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectPrinterToolStripMenuItem1.Click
         Dim pd As PrintDialog
         pd = New PrintDialog()
+        pd.PrinterSettings = pPrinterSettings
         pd.ShowDialog()
     End Sub
 
@@ -275,9 +282,17 @@ Partial Friend Class frmMain
         Dim pd As New PrintDocument
         ' Every document gets the same page handler, so setup, preview and print all render
         ' through Print_PrintPage.
+        pd.DefaultPageSettings = pPageSettings
+        pd.PrinterSettings = pPrinterSettings
+        AddHandler pd.QueryPageSettings, AddressOf Print_QueryPageSettings
         AddHandler pd.PrintPage, AddressOf Print_PrintPage
         Return pd
     End Function
+
+    Private Sub Print_QueryPageSettings(sender As Object, e As QueryPageSettingsEventArgs)
+        Dim bgImage As Bitmap = CombineImages()
+        e.PageSettings.Landscape = bgImage.Width > bgImage.Height
+    End Sub
 
     Private Sub Print_PrintPage(sender As Object, e As Printing.PrintPageEventArgs)
         ' The page prints the combined chart image.
@@ -289,17 +304,17 @@ Partial Friend Class frmMain
         ' (landscape) or page height (portrait) and keeps its aspect ratio.
         If bgImage.Width > bgImage.Height Then
             e.PageSettings.Landscape = True
-            imageWidthToDraw = e.PageBounds.Width
+            imageWidthToDraw = e.MarginBounds.Width
             ' Example: an 800x600 image on a 1100-wide page gives a height of 1100*600/800 = 825.
             ' The Double result is narrowed to Integer.
-            imageHeightToDraw = (e.PageBounds.Width * bgImage.Height) / bgImage.Width
+            imageHeightToDraw = (e.MarginBounds.Width * bgImage.Height) / bgImage.Width
         Else
             e.PageSettings.Landscape = False
-            imageHeightToDraw = e.PageBounds.Height
-            imageWidthToDraw = (e.PageBounds.Height * bgImage.Width) / bgImage.Height
+            imageHeightToDraw = e.MarginBounds.Height
+            imageWidthToDraw = (e.MarginBounds.Height * bgImage.Width) / bgImage.Height
         End If
 
-        ' Drawing starts at the margin corner, while the size comes from the full page bounds.
+        ' Drawing starts at the margin corner, and the size comes from the margin bounds.
         e.Graphics.DrawImage(bgImage, e.MarginBounds.Left, e.MarginBounds.Top, imageWidthToDraw, imageHeightToDraw)
         ' The output is always a single page.
         e.HasMorePages = False
