@@ -99,7 +99,7 @@ Public Class frmOther
         ' fields can be corrected.
         If bCheckInput() Then
             Other.bSummary = Me.chkSummary.Checked
-            Other.sFSummary = Me.txtSummary.Text
+            If bHourly Then Other.sFSummary = Me.txtSummary.Text
             Other.bBeaufort = Me.chkBeaufort.Checked
             Other.iBeaufortWindSpeedUnits = CType(Me.cmbWindSpeedUnits.SelectedIndex, WindSpeedUnits_enum)
             If Me.chkRotate.Checked = True Then
@@ -162,8 +162,8 @@ Public Class frmOther
         If Trim(Me.txtTimeZone.Text) = String.Empty Then
             Me.txtTimeZone.Text = "0"
         Else
-            Dim timeZone As Single = CSng(Me.txtTimeZone.Text)
-            If timeZone < -12.0F Or timeZone > 12.0F Then
+            Dim timeZone As Single = If(IsNumeric(Me.txtTimeZone.Text), CSng(Me.txtTimeZone.Text), Single.NaN)
+            If Single.IsNaN(timeZone) Or timeZone < -12.0F Or timeZone > 12.0F Then
                 msgErr = "Time zone must be a number between -12 and 12."
                 errPrv.SetError(Me.txtTimeZone, msgErr)
             End If
