@@ -7,6 +7,7 @@ Friend Class frmSHP
     ''' One ErrorProvider serves the whole form. Each failing field gets its own mark and message.
     ''' </summary>
     Dim errPrv As New ErrorProvider
+    Private bPlotFailed As Boolean
     Private Sub frmSHP_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
 
@@ -74,14 +75,14 @@ Friend Class frmSHP
             ' check the file
             If IO.File.Exists(SHPSettings.sFile) Then
                 If chkOverwrite.Checked Then
-                    ' The companion files are named by replacing ".shp" in the path, e.g. rose.shp
+                    ' The companion files are named by changing the extension of the path, e.g. rose.shp
                     ' gives rose.shx, rose.dbf and rose.prj. All four are deleted so no stale part
                     ' of the old shapefile remains next to the new one.
                     Dim sFileShx As String = SHPSettings.sFile
-                    sFileShx = Replace(sFileShx, ".shp", ".shx")
+                    sFileShx = IO.Path.ChangeExtension(sFileShx, ".shx")
                     Dim sFileDbf As String = SHPSettings.sFile
-                    sFileDbf = Replace(sFileDbf, ".shp", ".dbf")
-                    Dim sFilePrj As String = Replace(SHPSettings.sFile, ".shp", ".prj")
+                    sFileDbf = IO.Path.ChangeExtension(sFileDbf, ".dbf")
+                    Dim sFilePrj As String = IO.Path.ChangeExtension(SHPSettings.sFile, ".prj")
                     DeleteFile(SHPSettings.sFile)
                     DeleteFile(sFileShx)
                     DeleteFile(sFileDbf)
@@ -95,6 +96,7 @@ Friend Class frmSHP
 
             ' plot the SHP file
             PlotSHP()
+            If bPlotFailed Then Exit Sub
 
             MessageBox.Show("The shapefile has been produced." + vbCrLf + SHPSettings.sFile,
                             "WindRose PRO", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -439,6 +441,7 @@ Friend Class frmSHP
     Public Sub PlotSHP()
 
         Dim CircularFenceSHP As New clsSHP
+        bPlotFailed = False
 
         Try
 
@@ -509,6 +512,7 @@ Friend Class frmSHP
             ' Errors while building the shapefile are reported here and not rethrown to the
             ' caller.
             Cursor.Current = Cursors.Default
+            bPlotFailed = True
             IssueErrorMessage("Error creating the shapefile." + vbCrLf + ex.Message)
             If CircularFenceSHP IsNot Nothing Then
                 CircularFenceSHP = Nothing
