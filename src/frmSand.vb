@@ -66,10 +66,13 @@ Public Class frmSand
     Private Sub btnOk_Click(sender As Object, e As EventArgs) _
             Handles btnOk.Click
 
-        ' The switch state is stored before any input is checked, so it is kept even when
-        ' validation fails.
-        Sand.bUse = chkSandMovement.Checked
-        If chkSandMovement.Checked = False Then Close()
+        ' The switch state is stored at once only when it is off; when on, it is stored only
+        ' after validation passes.
+        If chkSandMovement.Checked = False Then
+            Sand.bUse = chkSandMovement.Checked
+            Close()
+            Return
+        End If
 
         errPrv.Clear()
         ' Values are copied into Sand only after every field passes; on failure Sand keeps its old
