@@ -7,6 +7,7 @@ Public Class frmScale
    Inherits System.Windows.Forms.Form
    Private Sub frmScale_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
       Dim tt As ToolTip = New ToolTip()
+      AddHandler Me.FormClosed, Sub(s As Object, ev As FormClosedEventArgs) tt.Dispose()
       tt.SetToolTip(Me.btnOk, "Save & exit")
       tt.SetToolTip(Me.btnExit, "Exit without save")
       tt.Active = True
@@ -47,14 +48,15 @@ Public Class frmScale
 
    Private Function bCheckInput() As Boolean
       Dim msg As String
+      Dim d As Double
       bCheckInput = False
 
-      ' The first failing field gets the error and ends the check; only blank text or exactly "0"
-      ' is refused.
-      If Trim(txtScaleWR.Text) = String.Empty Or Trim(txtScaleWR.Text) = "0" Then
+      ' The first failing field gets the error and ends the check; text that is not a number
+      ' greater than zero is refused.
+      If Not Double.TryParse(Trim(txtScaleWR.Text), d) OrElse d <= 0 Then
          msg = "Insert a positive value for the scale."
          txtIssueError(txtScaleWR, msg)
-      ElseIf Trim(txtScaleData.Text) = String.Empty Or Trim(txtScaleData.Text) = "0" Then
+      ElseIf Not Double.TryParse(Trim(txtScaleData.Text), d) OrElse d <= 0 Then
          msg = "Insert a positive value for the scale."
          txtIssueError(txtScaleData, msg)
       Else
