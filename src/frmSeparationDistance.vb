@@ -66,7 +66,10 @@ Public Class frmSeparationDistance
         ' Removes markers from an earlier attempt, so only fields that still fail stay marked.
         errPrv.Clear()
 
-        If bCheckInput() Then
+        If Not chkCalculate.Checked Then
+            Separation.bCalculate = False
+            Close()
+        ElseIf bCheckInput() Then
             Separation.bCalculate = chkCalculate.Checked
             Separation.rOER = CSng(txtOER.Text)
             Separation.rProbability = CSng(txtProbability.Text)
