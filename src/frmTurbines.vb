@@ -597,9 +597,10 @@ Public Class frmTurbines
             Dim rWindSpeed As Single
             Dim rWindPower As Single
             With grdPowerCurve.Rows
-                ' The loop bound is the stored level count, while the values come from the grid.
+                ' The loop bound is the smaller of the stored level count and the grid row count,
+                ' while the values come from the grid.
                 ' The two agree while the grid still shows the selected turbine's curve.
-                For i As Integer = 0 To (WorkTurbines(iSel).iLevels - 1)
+                For i As Integer = 0 To (Math.Min(WorkTurbines(iSel).iLevels, .Count) - 1)
                     rWindSpeed = .Item(i).Cells(0).Value
                     rWindPower = .Item(i).Cells(1).Value
                     rWindMin = Math.Min(rWindMin, rWindSpeed)
@@ -890,9 +891,16 @@ Public Class frmTurbines
 
         '## load turbines
         If sTurbineFile = String.Empty Then Exit Sub
-        If Not bLoadTurbines() Then Exit Sub
+        Dim iOldTurbinesIn As Integer = iTurbinesIn
+        If Not bLoadTurbines() Then
+            iTurbinesIn = iOldTurbinesIn
+            Exit Sub
+        End If
         ' A file with no turbines leaves the current list as it is.
-        If iTurbinesIn <= 0 Then Exit Sub
+        If iTurbinesIn <= 0 Then
+            iTurbinesIn = iOldTurbinesIn
+            Exit Sub
+        End If
 
         Call LoadTurbinesFromFile()
 
