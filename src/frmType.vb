@@ -170,7 +170,8 @@ Public Class frmType
             Else
                 ' CSng and ToString both use the current culture, so the value reads back the same
                 ' way it was shown.
-                Plot.rPercentileValue = CSng(txtPercentileValue.Text)
+                Dim rPct As Single
+                If Single.TryParse(txtPercentileValue.Text, rPct) Then Plot.rPercentileValue = rPct
             End If
 
 
@@ -196,7 +197,8 @@ Public Class frmType
             Plot.iPointSize = scrSize.Value
             ' For raw data with fixed size, bCheckInput has already replaced an empty scale with
             ' 0.1.
-            Plot.rScale = CSng(txtScale.Text)
+            Dim rScl As Single
+            If Single.TryParse(txtScale.Text, rScl) Then Plot.rScale = rScl
 
 
             'Re-draw windrose
@@ -309,14 +311,14 @@ Public Class frmType
             Case 3
                 grpTernaryPlot.Enabled = False
                 frameMinMaxMean.Enabled = True
-                Call EnableTxt(txtLegendMin)
-                Call EnableTxt(txtLegendMean)
-                Call EnableTxt(txtLegendMax)
+                If chkMinimum.Checked Then Call EnableTxt(txtLegendMin) Else Call DisableTxt(txtLegendMin)
+                If chkMean.Checked Then Call EnableTxt(txtLegendMean) Else Call DisableTxt(txtLegendMean)
+                If chkMaximum.Checked Then Call EnableTxt(txtLegendMax) Else Call DisableTxt(txtLegendMax)
                 chkMinimum.Enabled = True
                 chkMean.Enabled = True
                 chkMaximum.Enabled = True
-                Call EnableTxt(txtLegendPercentile)
-                Call EnableTxt(txtPercentileValue)
+                If chkPercentile.Checked Then Call EnableTxt(txtLegendPercentile) Else Call DisableTxt(txtLegendPercentile)
+                If chkPercentile.Checked Then Call EnableTxt(txtPercentileValue) Else Call DisableTxt(txtPercentileValue)
                 chkPercentile.Enabled = True
                 cmbDirections.Enabled = True
                 chkWindRoseWithoutSpaces.Enabled = True
