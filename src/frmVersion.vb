@@ -132,6 +132,15 @@ Public Class frmVersion
         End Try
     End Sub
 
+    Private Sub frmVersion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        ' A fresh client takes the place of the old one, so its events no longer reach this form
+        ' and the form can still be shown again.
+        Dim oOldWC As WebClient = oWC
+        oWC = New WebClient
+        If oOldWC.IsBusy Then oOldWC.CancelAsync()
+        oOldWC.Dispose()
+    End Sub
+
     Private Sub lnkRenew_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkRenew.LinkClicked
         Dim path As String = "https://shop.example/renew-maintenance"
         If WebSiteIsAvailable(path) = True Then
