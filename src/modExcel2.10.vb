@@ -10,6 +10,8 @@ Partial Module modExcel2
     ''' </summary>
     Private Sub CreateSandMovementWorkSheet(oWorkBook As Object, sWorkSheet As String)
 
+        Dim oWorkSheet As Object = Nothing
+
         Try
             Cursor.Current = Cursors.WaitCursor
 
@@ -17,8 +19,6 @@ Partial Module modExcel2
             Dim iCol As Integer
 
             Dim AzimuthIncrement As Single
-
-            Dim oWorkSheet As Object = Nothing
 
             oWorkSheet = oWorkBook.Sheets.Add(After:=oWorkBook.Worksheets(iSheets))
             oWorkSheet.Name = sWorkSheet
@@ -121,6 +121,7 @@ Partial Module modExcel2
         Catch ex As Exception
             ' Also restores the cursor on failure, so the wait cursor is not left showing.
             Cursor.Current = Cursors.Default
+            If oWorkSheet IsNot Nothing Then releaseObject(oWorkSheet)
             IssueErrorMessage("Error writing Sand Movement worksheet." & vbCrLf & ex.Message)
         End Try
 
