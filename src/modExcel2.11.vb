@@ -210,6 +210,8 @@ Partial Module modExcel2
             ' before any Excel call could fail.
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
+            If oSheet IsNot Nothing Then releaseObject(oSheet)
+
             IssueErrorMessage("Error writing Separation Distances worksheet." & ControlChars.NewLine & ex.Message)
 
         End Try
