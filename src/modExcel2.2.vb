@@ -6,8 +6,8 @@ Partial Module modExcel2
     ''' at run time.
     ''' </summary>
     Private Sub CreateSummaryWorkSheet(oWorkBook As Object, sWorkSheet As String)
+        Dim oWorkSheet As Object = Nothing
         Try
-            Dim oWorkSheet As Object
 
             Cursor.Current = Cursors.WaitCursor
 
@@ -520,6 +520,10 @@ Partial Module modExcel2
 
             IssueErrorMessage("Error writing Summary worksheet." & vbCrLf &
                                 ex.Message)
+
+            If oWorkSheet IsNot Nothing Then
+                releaseObject(oWorkSheet)
+            End If
 
         End Try
 
