@@ -1,10 +1,10 @@
 Partial Module modExcel2
 
     Private Sub CreateErosionWorkSheet(ByVal oWorkBook As Object, ByVal sWorkSheet As String)
+        Dim sCounter As Object = Nothing
         Try
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             '------------------------------------------------------------------------
-            Dim sCounter As Object = Nothing
             Dim iRow As Integer
             Dim iCol As Integer
             '------------------------------------------------------------------------
@@ -55,6 +55,7 @@ Partial Module modExcel2
         Catch ex As Exception
             ' Reset here too so a failure does not leave the wait cursor showing.
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            If sCounter IsNot Nothing Then releaseObject(sCounter)
             IssueErrorMessage("Error writing Erosion worksheet." & vbCrLf & ex.Message)
         End Try
     End Sub
