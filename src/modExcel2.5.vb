@@ -4,6 +4,7 @@ Partial Module modExcel2
     Private Sub CreateDistributionsWorkSheet(oExc As Object, oWorkBook As Object, sWorkSheet As String)
         ' Any failure is reported in a message box and stops the export of this sheet. Whatever
         ' cells and charts were already written stay on the worksheet.
+        Dim oWorkSheet As Object = Nothing
         Try
             Cursor.Current = Cursors.WaitCursor
 
@@ -11,7 +12,6 @@ Partial Module modExcel2
             Dim rowHeaders As Integer, columnHeaders As Integer  ' Row and column numbers
             Dim iChartX As Integer, iChartY As Integer
             Dim x As Single, f1 As Single, f2 As Single
-            Dim oWorkSheet As Object
             Dim LastCell As String, FirstCell As String
             Dim mycell As Object
             Dim sCell1 As String, sCell2 As String, iCol As Short
@@ -270,6 +270,7 @@ Partial Module modExcel2
 
         Catch ex As Exception
             Cursor.Current = Cursors.Default
+            If oWorkSheet IsNot Nothing Then releaseObject(oWorkSheet)
             Call IssueErrorMessage("Error writing Distributions worksheet." & vbCrLf & ex.Message)
         End Try
     End Sub
