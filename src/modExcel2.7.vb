@@ -209,7 +209,7 @@ Partial Module modExcel2
             oRange2 = oSheet.Range(sSel2)
             Dim oRange4 As Object = oSheet.Range(sSelX)
             oRange3 = oExc.Union(oRange1, oRange2, oRange4)
-            InsertExcelChartNet_NEW(oSheet, oChartType, oRange3, 5, rFirstChartRow, 600, 400, _
+            InsertExcelChartNet_NEW(oSheet, oChartType, oRange3, 5 + 600 + 5, rFirstChartRow, 600, 400, _
               sPreTitle & "Typical day (Modal WD)", "Hour", "Average value")
 
             ' Cleanup:
