@@ -188,7 +188,7 @@ Partial Module modExcel2
 
                 'Graphs
 
-                Dim iRow1 As Integer = 4
+                Dim iRow1 As Integer = 5
                 ' iRow now holds the last data row written, so the range ends with the final
                 ' orientation.
                 Dim iRow2 As Integer = iRow
