@@ -125,6 +125,7 @@ Module modSand
                         Sand.iBelowThreshold += 1
                     Else
 
+                        iSpd = -1
                         For y As Integer = 0 To Sand.rLowerBound.GetUpperBound(0)
                             If rWS >= Sand.rLowerBound(y) And rWS <= Sand.rUpperBound(y) Then
                                 Sand.iAvgSpdCount(y) += 1
@@ -153,7 +154,7 @@ Module modSand
                             Next
                         End If
 
-                        Sand.iEvents(iSpd, iDir) += 1 'events per direction
+                        If iSpd >= 0 Then Sand.iEvents(iSpd, iDir) += 1 'events per direction
 
                     End If
 
@@ -260,7 +261,7 @@ Module modSand
 
             Else
 
-                If Sand.rXComponent > 0 Then
+                If Sand.rXComponent < 0 Then
                     Sand.rResultantDriftDirection = 270
                 Else
                     Sand.rResultantDriftDirection = 90
