@@ -25,6 +25,8 @@ Friend Module modUtilities
                     If CodiceASCII = 45 Then 'se è un segno meno
                         ' cerchiamo il segno meno già presente
                         If InStr(1, tBox.Text, "-") <> 0 Then CodiceASCII = 0
+                    ElseIf CodiceASCII >= 32 Then
+                        CodiceASCII = 0
                     End If
                 Else
                     CodiceASCII = 0
@@ -153,7 +155,7 @@ Friend Module modUtilities
         M = Int(dTmp * 60) : dTmp = dTmp * 60 - M
         S = dTmp * 60
         D = sign * D
-        sResult = Trim(Str(D)) & "#" & Trim(Str(M)) & "#" & Trim(Str(S))
+        sResult = If(sign < 0, "-", "") & Trim(Str(Math.Abs(D))) & "#" & Trim(Str(M)) & "#" & Trim(Str(S))
         Return sResult
     End Function
 
@@ -162,8 +164,10 @@ Friend Module modUtilities
 
         If Len(Trim(sString)) <= iMaxLength Then
             sResult = Trim(sString)
+        ElseIf iMaxLength < 16 Then
+            sResult = Mid(Trim(sString), 1, Math.Max(CInt(iMaxLength), 0))
         Else
-            sResult = Mid(sString, 1, iMaxLength - 13) & "..." & Mid(sString, Len(Trim(sString)) - 13 + 1, 13)
+            sResult = Mid(sString, 1, iMaxLength - 16) & "..." & Mid(sString, Len(Trim(sString)) - 13 + 1, 13)
         End If
         Return sResult
     End Function
