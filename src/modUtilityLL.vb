@@ -40,6 +40,7 @@ Module modUtilityLL
         ' At 90° A reaches π/2, where the tangent grows without bound. The cap stays 1e-6 below
         ' π/2, so Log(Tan) is about ln(1e6) ≈ 13.8.
         If A >= CDbl(Math.PI / 2) Then A = 1.5707953267948966
+        If A <= 0.000001 Then A = 0.000001
         A = Math.Log(Math.Tan(A))
         LatGrdToMm = CInt(A * R_TERRA_M)
 
@@ -57,6 +58,7 @@ Module modUtilityLL
 
         A = Math.PI / 4 + GmsToRad(LatGms) / 2
         If A >= CDbl(Math.PI / 2) Then A = 1.5707953267948966
+        If A <= 0.000001 Then A = 0.000001
         A = Math.Log(Math.Tan(A))
         LatGmsToMm = CInt(A * R_TERRA_M)
 
