@@ -20,8 +20,9 @@ Module modWM
         watermark_bm.MakeTransparent(watermark_bm.GetPixel(0, 0))
 
         ' Draw the watermark.
-        Dim gr As Graphics = Graphics.FromImage(result_bm)
-        gr.DrawImage(watermark_bm, x, y)
+        Using gr As Graphics = Graphics.FromImage(result_bm)
+            gr.DrawImage(watermark_bm, x, y)
+        End Using
     End Sub
 
 End Module
