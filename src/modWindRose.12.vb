@@ -113,7 +113,7 @@ Partial Module modWindRose
             For i = Plot.iDirections - 1 To Plot.iDirections - 3 Step -1
                 For j = 0 To Plot.iDirections - 1
                     If iCol = 9 Then Exit For
-                    If [iS](i) = iE(j) Then
+                    If [iS](i) = iE(j) AndAlso (i = Plot.iDirections - 1 OrElse [iS](i) <> [iS](i + 1)) Then
                         iD(iCol) = sDir(j)
                         iCol = iCol + 1
                     End If
@@ -142,7 +142,7 @@ Partial Module modWindRose
                 For k = 0 To Plot.iDirections - 1
                     ' j caps the names at three, as iCol = 9 does above.
                     If j = 3 Then Exit For
-                    If (f(i) = rMaximumSpeed(k)) Then
+                    If (f(i) = rMaximumSpeed(k)) AndAlso (i = Plot.iDirections - 1 OrElse f(i) <> f(i + 1)) Then
                         j = j + 1
                         iD(iCol) = sDir(k)
                         iCol = iCol + 1
@@ -164,7 +164,7 @@ Partial Module modWindRose
             For i = Plot.iDirections - 1 To Plot.iDirections - 3 Step -1
                 For k = 0 To Plot.iDirections - 1
                     If j = 3 Then Exit For
-                    If (f(i) = rAverageSpeed(k)) Then
+                    If (f(i) = rAverageSpeed(k)) AndAlso (i = Plot.iDirections - 1 OrElse f(i) <> f(i + 1)) Then
                         j = j + 1
                         iD(iCol) = sDir(k)
                         iCol = iCol + 1
