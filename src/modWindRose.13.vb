@@ -18,6 +18,8 @@ Partial Module modWindRose
         ' Cleared first so that any exception caught below leaves it False; it becomes True only
         ' after the report is written and the chart scales are updated.
         bAnalysedCorrectly = False
+        Dim iStart As Int16
+        Dim bFileOpened As Boolean = False
 
         ' Elaborates data expressed as joint frequencies
         Try
@@ -25,7 +27,6 @@ Partial Module modWindRose
             Dim rMyPerc As Single = 0
             Dim rAngles() As Single
             Dim sMyNote As String = String.Empty
-            Dim iStart As Int16
             Dim rStepAngle As Single
 
 
@@ -66,6 +67,7 @@ Partial Module modWindRose
 
             ' Output mode replaces any existing report with the same name.
             FileOpen(iStart, sOutputFile, OpenMode.Output)
+            bFileOpened = True
 
             PrintLine(iStart, "------------------------------------------------")
             PrintLine(iStart, "WindRose is copyright Zalronia srl (" & sYear & ")")
@@ -243,6 +245,7 @@ Partial Module modWindRose
                 AddToNotes(sMyNote & vbCrLf)
             Next i
             FileClose(iStart)
+            bFileOpened = False
 
             'Updates internal scales for each chart
             UpdateChartsScales()
@@ -259,6 +262,7 @@ Partial Module modWindRose
             DataInfo.iFilteredData = DataInfo.iValidData
 
         Catch oErr As Exception
+            If bFileOpened Then FileClose(iStart)
             IssueErrorMessage("Error analysing data of frequencies." & vbCrLf & oErr.Message)
         End Try
     End Sub
