@@ -166,6 +166,8 @@ Partial Module modWindRose
                     ' iFilteredData values.
                     ReDim Preserve vSortedData(iDateCounter)
                     vSortedData(iDateCounter) = DatiMeteo(Giorno).WS
+                    DataInfo.rAverageData = DataInfo.rAverageData + DatiMeteo(Giorno).WS
+                    DataInfo.rMaximumData = Max(DataInfo.rMaximumData, DatiMeteo(Giorno).WS)
 
                     ' Calms are kept out of the sectors and the rose. They stay in vSortedData,
                     ' the Beaufort counts and the data distribution, and they count in
@@ -255,8 +257,6 @@ Partial Module modWindRose
                             rAverageSpeed(Settore) = rAverageSpeed(Settore) + DatiMeteo(Giorno).WS
                             rMinimumSpeed(Settore) = Min(rMinimumSpeed(Settore), DatiMeteo(Giorno).WS)
                             rMaximumSpeed(Settore) = Max(rMaximumSpeed(Settore), DatiMeteo(Giorno).WS)
-                            DataInfo.rMaximumData = Max(DataInfo.rMaximumData, DatiMeteo(Giorno).WS)
-                            DataInfo.rAverageData = DataInfo.rAverageData + DatiMeteo(Giorno).WS
                             If Plot.bPercentile = True Then
                                 If nAverageSpeed(Settore) >= MaxPercentile Then
                                     MaxPercentile = MaxPercentile + 100

@@ -71,4 +71,16 @@ Public Class AnalysisTests
         Assert.Equal(1, iBeaufortEvents(0))
     End Sub
 
+    <Fact>
+    Public Sub AverageAndMaximumCoverCalmsAndSpeedsAboveTheLastInterval()
+        Calms.bUse = True
+        Calms.rThreshols = 0.5
+        Dim rAbove As Single = Ranges(iIntervals - 1).FinalValue + 10
+        LoadRecords(#2021-01-04 01:00#, 90, 0.2, #2021-01-04 02:00#, 90, 2.0, #2021-01-04 03:00#, 90, rAbove)
+        Dim sReport As String = Analyse()
+        Assert.Equal((0.2F + 2.0F + rAbove) / 3, DataInfo.rAverageData, 3)
+        Assert.Equal(rAbove, DataInfo.rMaximumData)
+        Assert.Contains("Maximum " & Space(8) & rAbove.ToString, sReport)
+    End Sub
+
 End Class
