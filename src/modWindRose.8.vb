@@ -272,7 +272,7 @@ CheckOut:
                 ' structure function is 0. A zero variance makes this division a floating NaN
                 ' rather than an exception.
                 rAutocorrelation(iTime) = rCovar / (Sqrt(rVar1) * Sqrt(rVar2))
-                rStructureFunction(iTime) = rStrFunc / DataInfo.iValidData
+                rStructureFunction(iTime) = rStrFunc / iV
 
             Next
 
