@@ -496,7 +496,11 @@ Public Class frmWindPower
     Private Sub btnOk_Click(ByVal sender As System.Object, _
                             ByVal e As System.EventArgs) Handles btnOk.Click
 
-        If Not chkWindPower.Checked Then Me.Close()
+        If Not chkWindPower.Checked Then
+            WindPower.bCalculate = False
+            Me.Close()
+            Exit Sub
+        End If
 
         errPrv.Clear()
         If bCheckInput() Then
