@@ -79,9 +79,9 @@ Friend Class clsKML
         rMultiplier = m_MaxRadiusM / dMaxRad
 
         Dim dDirInterval As Double
-        Dim dGrovatonAmpl As Double
+        Dim dPetalHalfWidth As Double
         Dim dDirWidth As Double
-        Dim dGrovatonCenter As Double
+        Dim dPetalSpanDeg As Double
         Dim dSectorSize As Double
         Dim dSectorSizeDeg As Double
         Dim iUTMZone As Byte
@@ -146,7 +146,7 @@ Friend Class clsKML
         dDirWidth = 360 / (iDirsWidth * m_iDirections) * Math.PI / 180
 
         ' Half the petal width on each side of the direction centre.
-        dGrovatonAmpl = 0.5 * dDirWidth
+        dPetalHalfWidth = 0.5 * dDirWidth
         dSectorSizeDeg = (180 / Math.PI) * dDirWidth
 
         Dim dRads(m_iDirections - 1) As Single
@@ -199,12 +199,12 @@ Friend Class clsKML
 
                 Dim dDirCenter As Double
 
-                'grovaton center measured clockwise from E
+                'petal center measured clockwise from E
                 dDirCenter = 1.5 * Math.PI + iDir * dDirInterval
 
-                'grovaton + clockwise from E
-                dFromAngle = dDirCenter - dGrovatonAmpl
-                dToAngle = dDirCenter + dGrovatonAmpl
+                'petal + clockwise from E
+                dFromAngle = dDirCenter - dPetalHalfWidth
+                dToAngle = dDirCenter + dPetalHalfWidth
 
                 ' Taken before normalisation, so the step is always minus one twentieth of the
                 ' petal width: a 22.5° petal gives steps of -1.125°.
@@ -223,14 +223,14 @@ Friend Class clsKML
 
                 ' This holds the signed span from dFromAngle to dToAngle in degrees, compared
                 ' below against the petal width to decide the swap.
-                dGrovatonCenter = (dFromAngle - dToAngle) * 180 / Math.PI
+                dPetalSpanDeg = (dFromAngle - dToAngle) * 180 / Math.PI
 
                 'swaps dFromAngle and dToAngle when the arc defined by (dFromAngle, dToAngle)
                 'is supposed to be greater than 180° but actually goes the opposite way.
                 'this is valid only for the arc containing N; therefore the direction of
                 'rotation is currently hardcoded
-                If dGrovatonCenter <> dSectorSizeDeg Then
-                    If 360 + dGrovatonCenter <> dSectorSizeDeg Then
+                If dPetalSpanDeg <> dSectorSizeDeg Then
+                    If 360 + dPetalSpanDeg <> dSectorSizeDeg Then
                         Dim dTmp As Double
 
                         dTmp = dFromAngle
