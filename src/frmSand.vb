@@ -69,7 +69,7 @@ Public Class frmSand
         ' The switch state is stored at once only when it is off; when on, it is stored only
         ' after validation passes.
         If chkSandMovement.Checked = False Then
-            Sand.bUse = chkSandMovement.Checked
+            Sand.bUse = False
             Close()
             Return
         End If

@@ -7,7 +7,7 @@ Public Class frmScale
    Inherits System.Windows.Forms.Form
    Private Sub frmScale_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
       Dim tt As ToolTip = New ToolTip()
-      AddHandler Me.FormClosed, Sub(s As Object, ev As FormClosedEventArgs) tt.Dispose()
+      AddHandler Me.FormClosed, Sub() tt.Dispose()
       tt.SetToolTip(Me.btnOk, "Save & exit")
       tt.SetToolTip(Me.btnExit, "Exit without save")
       tt.Active = True
