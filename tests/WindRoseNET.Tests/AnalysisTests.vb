@@ -73,6 +73,8 @@ Public Class AnalysisTests
 
     <Fact>
     Public Sub AverageAndMaximumCoverCalmsAndSpeedsAboveTheLastInterval()
+        ' no date filter left by another test
+        DateTimeFilter.bApply = False
         Calms.bUse = True
         Calms.rThreshols = 0.5
         Dim rAbove As Single = Ranges(iIntervals - 1).FinalValue + 10
