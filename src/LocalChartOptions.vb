@@ -190,6 +190,8 @@ Friend Class LocalChartOptions
         m_TitleDocking = ChartOptions(ChartType).cTitleDocking
         m_TitleInsideChartArea = ChartOptions(ChartType).bTitleInsideChartArea
         m_TitleDockingOffset = ChartOptions(ChartType).iTitleDockingOffset
+        m_TitleBorderWidth = ChartOptions(ChartType).iTitleBorderWidth
+        m_TitleTextStyle = ChartOptions(ChartType).cTitleTextStyle
 
         m_LegendShow = ChartOptions(ChartType).bShowLegend
         m_LegendTitleText = ChartOptions(ChartType).sLegendTitle

@@ -1661,6 +1661,8 @@ Friend Class PowerChartOptions
         m_TitleInsideChartArea = ChartOptions(ChartType).bTitleInsideChartArea
 
         m_TitleDockingOffset = ChartOptions(ChartType).iTitleDockingOffset
+        m_TitleBorderWidth = ChartOptions(ChartType).iTitleBorderWidth
+        m_TitleTextStyle = ChartOptions(ChartType).cTitleTextStyle
 
 
         'Chart legend properties

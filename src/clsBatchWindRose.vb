@@ -1217,6 +1217,7 @@ Class clsBatchWindRose
         ' m_JointOccurrencies must be at least Directions by Speeds, indexed as (direction,
         ' speed).
         ReDim m_Radiuses(m_iDirections - 1)
+        m_MaxRadius = 0
         Dim iDirection As Short
         Dim iSpeed As Short
 
@@ -1226,8 +1227,7 @@ Class clsBatchWindRose
             m_Radiuses(iDirection) = 0
             For iSpeed = 0 To m_iSpeeds - 1
                 m_Radiuses(iDirection) += m_JointOccurrencies(iDirection, iSpeed)
-                ' m_MaxRadius is not reset here, so it keeps the largest spoke from any earlier
-                ' call on this instance.
+                ' m_MaxRadius is the largest spoke of this call.
                 m_MaxRadius = Math.Max(m_MaxRadius, m_Radiuses(iDirection))
             Next
 

@@ -715,6 +715,7 @@ Friend Class clsKML
     Public Sub GetRadiuses()
         ' ReDim discards any radii from an earlier call.
         ReDim m_Radiuses(m_iDirections - 1)          'tipo = directions
+        m_MaxRadius = 0
         Dim iDirection As Short
         Dim CalmsCircleRadius As Single
 
@@ -731,8 +732,7 @@ Friend Class clsKML
 
             For iSpeed = 0 To m_iSpeeds - 1
                 m_Radiuses(iDirection) += m_JointOccurrencies(iDirection, iSpeed)
-                ' m_MaxRadius only grows here: it becomes the largest of its previous value and every
-                ' running total.
+                ' m_MaxRadius becomes the largest running total of this call.
                 m_MaxRadius = Math.Max(m_MaxRadius, m_Radiuses(iDirection))
             Next iSpeed
         Next iDirection

@@ -9,7 +9,7 @@ Public Class clsWindPower
     Private m_CutIn As Single                 '// [m/s] cut-in speed
     Private m_CutOut As Single                '// [m/s] cut-out speed
     Private m_RatedSpeed As Single            '// [m/s] rated speed
-    Private m_RatedPower As Single            '// [W] rated power
+    Private m_RatedPower As Single            '// [kW] rated power
     Private m_Z0 As Single                    '// [m] roughness length
     Private m_UseLogarithm As Boolean         '// logarithmic or exponential extrapolation
     Private m_Exponent As Single              '// exponent for exponential extrapolation

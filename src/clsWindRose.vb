@@ -1057,12 +1057,13 @@ Friend Class clsWindRose
     End Sub
 
     ''' <summary>
-    ''' Sums the speed classes of each direction into m_Radiuses and grows m_MaxRadius. Needs
+    ''' Sums the speed classes of each direction into m_Radiuses and finds m_MaxRadius. Needs
     ''' Directions, Speeds and JointOccurrencies set first.
     ''' </summary>
     Public Sub GetRadiuses()
 
         ReDim m_Radiuses(m_iDirections - 1)
+        m_MaxRadius = 0
 
         Dim i As Integer
         Dim j As Integer
@@ -1073,8 +1074,8 @@ Friend Class clsWindRose
                 ' m_JointOccurrencies is indexed (direction, speed class); the total per direction
                 ' is the full sector length in counts.
                 m_Radiuses(i) = m_Radiuses(i) + m_JointOccurrencies(i, j)
-                ' m_MaxRadius is never reset here, so it keeps the largest direction total from
-                ' this call and any earlier one. It is a count, not pixels.
+                ' m_MaxRadius is the largest direction total of this call. It is a count, not
+                ' pixels.
                 m_MaxRadius = Math.Max(m_MaxRadius, m_Radiuses(i))
             Next j
         Next i

@@ -277,6 +277,9 @@ Public Class frmIntervals
         Dim i As Integer
         Dim dVal As Double
         Dim prevFinalVal As Double
+        ' The levels are built in a copy, as ReDim Preserve makes a new array, and reach Ranges
+        ' only when every row passes. With no rows Ranges stays as it is.
+        Dim NewRanges() As Range_str = Ranges
         Try
             For i = 1 To iLevelsIn
 
@@ -289,12 +292,12 @@ Public Class frmIntervals
                     MessageBox.Show("Initial level must be smaller than final level.", "WindRose PRO", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     'clear
                     If i > 1 Then
-                        ' Entries already written for earlier rows are reset before returning.
-                        ' iIntervals is not touched on this path.
+                        ' Entries already built for earlier rows are reset before returning.
+                        ' Ranges and iIntervals are not touched on this path.
                         Dim y As Integer
                         For y = 1 To i - 1
-                            'clear Ranges()
-                            Ranges(y - 1) = New Range_str
+                            'clear NewRanges()
+                            NewRanges(y - 1) = New Range_str
                         Next
                     End If
                     Return False
@@ -303,9 +306,7 @@ Public Class frmIntervals
                     'confronto il valore iniziale con il precedente valore finale
                     If dVal <> prevFinalVal Then
                         MessageBox.Show("Levels must be consecutive." & vbCrLf + "The final level of record N must be equal to the initial level of record N+1.", "WindRose PRO", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        ' This path leaves iIntervals at the count of rows that passed, and leaves
-                        ' their Ranges entries filled.
-                        iIntervals = i - 1
+                        ' This path leaves Ranges and iIntervals as they were.
                         Return False
                     End If
                 End If
@@ -319,19 +320,20 @@ Public Class frmIntervals
 
 
                 'aggiungo
-                ReDim Preserve Ranges(i - 1)
+                ReDim Preserve NewRanges(i - 1)
 
-                Ranges(i - 1).InitialValue = dVal
-                Ranges(i - 1).FinalValue = dVal2
+                NewRanges(i - 1).InitialValue = dVal
+                NewRanges(i - 1).FinalValue = dVal2
 
-                Ranges(i - 1).FillColor.R = col.R
-                Ranges(i - 1).FillColor.G = col.G
-                Ranges(i - 1).FillColor.B = col.B
+                NewRanges(i - 1).FillColor.R = col.R
+                NewRanges(i - 1).FillColor.G = col.G
+                NewRanges(i - 1).FillColor.B = col.B
 
-                Ranges(i - 1).Caption = sCaption
+                NewRanges(i - 1).Caption = sCaption
 
                 prevFinalVal = dVal2
             Next
+            Ranges = NewRanges
 
             ' Exit Function returns the default False, so a caller cannot tell this path apart
             ' from a failure.

@@ -38,6 +38,9 @@ Public Class frmPositioner
         picObject.Left = Position.X * picMain.Width
         ' Y counts up from the bottom edge, as in picObject_MouseMove.
         picObject.Top = (1 - Position.Y) * picMain.Height
+        ' Shown as picObject_MouseMove shows them, so OK without a drag keeps the position.
+        txtXPosition.Text = Position.X.ToString("f3")
+        txtYPosition.Text = Position.Y.ToString("f3")
 
     End Sub
 

@@ -192,9 +192,6 @@ Public Class frmTitle
                 cmbDecimalsMaximum.SelectedIndex = 0
             End If
 
-            'sets to false to signal that at the end notes must be read
-            NotesPlot.bShow = False
-
         Catch ex As Exception
             IssueErrorMessage("Error initialising Title form." & ex.Message)
         End Try
@@ -242,6 +239,8 @@ Public Class frmTitle
             SubTitlePlot.Caption = Trim(txtPlotSubTitle.Text)
 
             'Notes data
+            'sets to false to signal that the notes below must be read
+            NotesPlot.bShow = False
             'calms
             NotesPlot.Calms.bShow = chkCalms.Checked
             NotesPlot.Calms.bPercent = chkCalmsPercent.Checked
@@ -249,7 +248,7 @@ Public Class frmTitle
             ' Decimals are saved even while their combo is disabled, so the last choice survives
             ' turning a note off.
             NotesPlot.Calms.iDecimals = CByte(cmbDecimalsCalms.Text)
-            ' FillFields cleared NotesPlot.bShow, so it ends True only if at least one of the six
+            ' NotesPlot.bShow was cleared above, so it ends True only if at least one of the six
             ' notes is shown.
             If NotesPlot.Calms.bShow Then
                 NotesPlot.bShow = True

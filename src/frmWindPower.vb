@@ -366,7 +366,7 @@ Public Class frmWindPower
         ' Check values
 
         ' Wind speed
-        If txtWindSpeed.Text.Trim = String.Empty Then
+        If Not IsNumeric(txtWindSpeed.Text) Then
             sError = "Insert a positive numeric value for the wind speed."
             errPrv.SetError(txtWindSpeed, sError)
         Else
@@ -377,7 +377,7 @@ Public Class frmWindPower
         End If
 
         ' Power
-        If txtPower.Text.Trim = String.Empty Then
+        If Not IsNumeric(txtPower.Text) Then
             sError = "Insert a positive numeric value for the power."
             errPrv.SetError(txtPower, sError)
         Else
@@ -525,7 +525,7 @@ Public Class frmWindPower
             Dim iTurbinePowerIndex As Integer
             If chkUseFile.Checked And hh > 0 Then
                 ' Turbine k sits at combo index k + 1 because index 0 is the "Select" item, hence
-                ' the - 1. bCheckInput has already rejected index 0 when the file is in use.
+                ' the - 1. bCheckInput has already rejected index 0 and -1 when the file is in use.
                 Dim minHH As Single = Turbines(cmbTurbine.SelectedIndex - 1).rMinHubHeight
                 Dim maxHH As Single = Turbines(cmbTurbine.SelectedIndex - 1).rMaxHubHeight
                 ' This is only a warning; answering Yes stores a hub height outside the turbine's
@@ -779,8 +779,8 @@ Public Class frmWindPower
                 End If
             End If
 
-            ' Combo turbine selection
-            If chkUseFile.Checked = True And cmbTurbine.SelectedIndex = 0 Then
+            ' Combo turbine selection; -1 means no turbines file has been loaded
+            If chkUseFile.Checked = True And cmbTurbine.SelectedIndex <= 0 Then
                 sError = "Selecte a turbine."
                 errPrv.SetError(cmbTurbine, sError)
             End If
@@ -972,6 +972,10 @@ Public Class frmWindPower
         ' Import turbines & populate combo
         If bLoadTurbines() Then
             If iTurbinesIn > 0 Then FillComboTurbines()
+        Else
+            ' A rejected file has already replaced Turbines, so its combo and path go too
+            cmbTurbine.Items.Clear()
+            sTurbineFile = String.Empty
         End If
 
     End Sub
@@ -1011,7 +1015,7 @@ Public Class frmWindPower
         iTurbinesIn = GetChildValue(ndTbs, "Number", "int", 0)
         ' iTurbinesIn and Turbines are replaced before any entry is checked, so a rejected file
         ' still leaves them overwritten. FillForm resets iTurbinesIn to 0 after a failure;
-        ' btnLoad_Click only skips filling the combo.
+        ' btnLoad_Click empties the combo and forgets the path.
         ReDim Turbines(iTurbinesIn - 1)
 
         For iC As Integer = 0 To iTurbinesIn - 1

@@ -32,11 +32,12 @@ Partial Module modWindRose
             FileOpen(xIn, DataInfo.sFile, OpenMode.Input)
             Do Until EOF(xIn)
 
-                Dim sRecord As String = LineInput(xIn)
+                ' A line shorter than 91 characters is padded with blanks, so a short or blank
+                ' line is one invalid record.
+                Dim sRecord As String = LineInput(xIn).PadRight(91)
                 sRecordOut = String.Empty
 
-                ' Columns 67-90 hold the observation fields; a line shorter than 91 characters
-                ' throws, and the catch then ends the whole read with no valid data.
+                ' Columns 67-90 hold the observation fields.
                 Dim sObs As String = sRecord.Substring(67, 24)
 
                 If Not Regex.IsMatch(sObs, "^[0-9 ]+$") Then
@@ -173,7 +174,9 @@ Partial Module modWindRose
             FileOpen(xIn, DataInfo.sFile, OpenMode.Input)
             Do Until EOF(xIn)
 
-                Dim sRecord As String = LineInput(xIn)
+                ' Padded to the end of the wind group, so a short or blank line is one invalid
+                ' record.
+                Dim sRecord As String = LineInput(xIn).PadRight(78)
                 sRecordOut = String.Empty
                 ' Only lines marked "5-min" in columns 47-51, in any letter case, are used; other
                 ' lines are counted as invalid and not written to the report.

@@ -194,6 +194,7 @@ Partial Module modWindRose
             Exit Function
 
         Catch ex As Exception
+            FileClose(iFileNr)
             IssueErrorMessage("Error reading input file." & vbCrLf & ex.Message)
             DataInfo.iValidData = 0
         End Try

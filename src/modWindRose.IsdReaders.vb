@@ -112,7 +112,8 @@ Partial Module modWindRose
                 'calm winds get a direction of 0; variable winds are counted
                 If sTypeWindDirection = "C" Then
                     ' Calm records are stored with direction 0, so a direction filter with a lower
-                    ' limit above 0 drops them; variable winds keep the coded direction.
+                    ' limit above 0 drops them; variable winds keep the coded direction, and 999
+                    ' is dropped below as missing.
                     nWD = 0
                     nCalms = nCalms + 1
                 ElseIf sTypeWindDirection = "V" Then
@@ -185,8 +186,9 @@ Partial Module modWindRose
                 Dim sQCodePres As String = sRecord.Substring(104, 1)
                 sPrint = sPrint & sQCodePres & Space(1)
 
-                'add data
-                If (Filtering.bDirectionBelow And nWD < Filtering.rDirectionBelow) Or
+                'add data; a missing direction (999, not calm) or speed (9999) is invalid
+                If nWD > 360 Or nWS >= 999.9 Or
+                 (Filtering.bDirectionBelow And nWD < Filtering.rDirectionBelow) Or
                  (Filtering.bDirectionAbove And nWD > Filtering.rDirectionAbove) Or
                  (Filtering.bDataBelow And nWS < Filtering.rDataBelow) Or
                  (Filtering.bDataAbove And nWS > Filtering.rDataAbove) Then
@@ -355,8 +357,9 @@ Partial Module modWindRose
                 Dim sPr6 As String = sRecord.Substring(56, 5)
                 sPrint = sPrint & Space(1) & sPr6
 
-                'add data
-                If (Filtering.bDirectionBelow And nWD < Filtering.rDirectionBelow) Or
+                'add data; a missing direction or speed (-9999) is invalid
+                If nWD < 0 Or nWS < 0 Or
+                (Filtering.bDirectionBelow And nWD < Filtering.rDirectionBelow) Or
                 (Filtering.bDirectionAbove And nWD > Filtering.rDirectionAbove) Or
                 (Filtering.bDataBelow And nWS < Filtering.rDataBelow) Or
                 (Filtering.bDataAbove And nWS > Filtering.rDataAbove) Then

@@ -45,6 +45,10 @@ Friend Module Behind
     ''' </summary>
     Private Sub DismissMessages(sender As Object, e As EventArgs)
         If oShown Is Nothing Then oShown = New Dictionary(Of Form, Date)
+        ' a default instance shown again is timed from its new showing
+        For Each f As Form In oShown.Keys.Where(Function(x) Not (x.Visible AndAlso x.Modal)).ToList()
+            oShown.Remove(f)
+        Next
         For Each f As Form In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal).ToList()
             If Not oShown.ContainsKey(f) Then oShown(f) = Now
             If (Now - oShown(f)).TotalSeconds > 30 Then

@@ -39,6 +39,11 @@ Public Class ChartTests
     Public Sub EachDataChartShowsTheAnalysedNumbersAndIsSaved()
         Dim sFolder As String = Path.Combine(Path.GetTempPath(), "WindRoseNET.Tests")
         Dim oCharts As New Dictionary(Of CHtype, Double()())
+        ' a stored title border and style that the options grid must keep when it is applied
+        For Each c As CHtype In {CHtype.RawData, CHtype.TypicalDay, CHtype.DataColumn, CHtype.MonthlyDistribution}
+            ChartOptions(c).iTitleBorderWidth = 2
+            ChartOptions(c).cTitleTextStyle = TextStyle.Shadow
+        Next
         For Each oItem As ToolStripMenuItem In {Main.RawDataToolStripMenuItem1, Main.TypicalDayToolStripMenuItem, Main.DataColumnsToolStripMenuItem, Main.MonthlyDistributionToolStripMenuItem1}
             Dim sPicture As String = Path.Combine(sFolder, "chart" & oCharts.Count & ".png")
             If File.Exists(sPicture) Then File.Delete(sPicture)
@@ -46,6 +51,8 @@ Public Class ChartTests
             Dim rValues()() As Double = OpenChart(oItem, sPicture, sTitle)
             oCharts(ChartType) = rValues
             Assert.Equal("Changed title", sTitle)
+            Assert.Equal(2, ChartOptions(ChartType).iTitleBorderWidth)
+            Assert.Equal(TextStyle.Shadow, ChartOptions(ChartType).cTitleTextStyle)
             Assert.Equal({137, 80, 78, 71}, File.ReadAllBytes(sPicture).Take(4).Select(Function(b) CInt(b)).ToArray())
         Next
         Assert.Empty(Messages)
@@ -97,7 +104,9 @@ Public Class ChartTests
         ' a new catalogue, without the turbines of another test
         WindRose_NET.My.MyProject.Forms.frmTurbines = Nothing
         Dim rPower() As Double = Nothing
+        ChartOptions(CHtype.PowerCurve).iTitleBorderWidth = 2
         WhenShown(Of frmChartPowerCurve)(Sub(f)
+                                             f.btnOk.PerformClick()
                                              rPower = f.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)).ToArray()
                                              f.Close()
                                          End Sub)
@@ -126,6 +135,7 @@ Public Class ChartTests
 
         Assert.Equal({"Leave form without saving ?"}, Messages)
         Assert.Equal(CHtype.PowerCurve, ChartType)
+        Assert.Equal(2, ChartOptions(CHtype.PowerCurve).iTitleBorderWidth)
         Assert.Equal(23, rPower.Length)
         Assert.Equal(25.0, rPower(4))
     End Sub

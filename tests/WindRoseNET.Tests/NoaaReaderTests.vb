@@ -10,12 +10,12 @@ Public Class NoaaReaderTests
     End Sub
 
     ''' <summary>
-    ''' Loads a file that the reader can't read, then DataInfo.sFile: the failed load must leave
-    ''' neither the data file nor the log open.
+    ''' Loads a file that the reader can't read, a record of each format whose year is no number,
+    ''' then DataInfo.sFile: the failed load must leave neither the data file nor the log open.
     ''' </summary>
     Private Sub LoadAfterAFailedLoad(iFileType As Integer)
         Dim sFile As String = DataInfo.sFile
-        DataInfo.sFile = TestFile("bad.dat", "bad")
+        DataInfo.sFile = TestFile("bad.dat", New String("x"c, 47) & "5-min".PadRight(20) & "   270    10".PadRight(24))
         Main.LoadData(iFileType)
         Assert.False(DataInfo.bInputFileRead)
         Assert.Single(Messages)
@@ -42,11 +42,13 @@ Public Class NoaaReaderTests
         DataInfo.sFile = TestFile("records.isd",
             sRecord("202101010000", "270", "N", "0050"),
             sRecord("202101010100", "999", "C", "0000"),
-            sRecord("202101010200", "090", "N", "9999"))
+            sRecord("202101010200", "090", "N", "9999"),
+            sRecord("202101010300", "999", "9", "0050"))
         Filtering.bDataAbove = True
         LoadAfterAFailedLoad(11)
 
-        AssertLoaded(3, 2, "isd.txt")
+        ' a missing direction is no reading
+        AssertLoaded(4, 2, "isd.txt")
         Assert.Equal(270.0F, DatiMeteo(0).WD)
         Assert.Equal(5.0F, DatiMeteo(0).WS)
         Assert.Equal(0.0F, DatiMeteo(1).WD)
@@ -58,11 +60,13 @@ Public Class NoaaReaderTests
         DataInfo.sFile = TestFile("records.isl",
             "2021 01 01 00   -59   -70 10176   270    50     8 -9999 -9999",
             "2021 01 01 01   -59   -70 10176   180    32     8 -9999 -9999",
-            "2021 01 01 02   -59   -70 10176   090 -9999     8 -9999 -9999")
+            "2021 01 01 02   -59   -70 10176   090 -9999     8 -9999 -9999",
+            "2021 01 01 03   -59   -70 10176 -9999    50     8 -9999 -9999")
         Filtering.bDataBelow = True
         LoadAfterAFailedLoad(12)
 
-        AssertLoaded(3, 2, "isd_lite.txt")
+        ' a missing direction is no reading
+        AssertLoaded(4, 2, "isd_lite.txt")
         Assert.Equal(180.0F, DatiMeteo(1).WD)
         Assert.Equal(3.2F, DatiMeteo(1).WS, 4)
     End Sub
@@ -75,10 +79,12 @@ Public Class NoaaReaderTests
         DataInfo.sFile = TestFile("records.dat",
             sRecord("1" & "0000", "   270    10   275    12"),
             sRecord("1" & "0001", "   M      M     M     M "),
+            "",
             sRecord("1" & "0002", "   090     4"))
         LoadAfterAFailedLoad(13)
 
-        AssertLoaded(3, 2, "asos_1min.txt")
+        ' a blank line is one invalid record, and the read goes on
+        AssertLoaded(4, 2, "asos_1min.txt")
         Assert.Equal(270.0F, DatiMeteo(0).WD)
         Assert.Equal(10 * 0.514444F, DatiMeteo(0).WS, 4)
         Assert.Equal(2S, DatiMeteo(1).iMinute)
@@ -92,10 +98,11 @@ Public Class NoaaReaderTests
         DataInfo.sFile = TestFile("records.dat",
             sRecord("0000", "27010KT"),
             sRecord("0005", "99999KT"),
+            "",
             sRecord("0010", "09004KT"))
         LoadAfterAFailedLoad(14)
 
-        AssertLoaded(3, 2, "asos_5min.txt")
+        AssertLoaded(4, 2, "asos_5min.txt")
         Assert.Equal(90.0F, DatiMeteo(1).WD)
         Assert.Equal(4 * 0.514444F, DatiMeteo(1).WS, 4)
     End Sub

@@ -65,6 +65,7 @@ Public Class OptionEffectTests
     Public Sub PositionerPlacesTheKmlLegendAtItsFractions()
         Dim oTop, oLeft As Integer
         Dim oFrame As Size
+        Dim sX, sY As String
         WhenShown(Of frmKML)(Sub(f)
                                  f.txtLegendX.Text = "0.25"
                                  f.txtLegendY.Text = "0.75"
@@ -72,14 +73,19 @@ Public Class OptionEffectTests
                                                                  oLeft = p.picObject.Left
                                                                  oTop = p.picObject.Top
                                                                  oFrame = p.picMain.Size
-                                                                 p.Close()
+                                                                 p.btnOk.PerformClick()
                                                              End Sub)
                                  f.btnLegendPosition.PerformClick()
+                                 sX = f.txtLegendX.Text
+                                 sY = f.txtLegendY.Text
                                  f.Close()
                              End Sub)
         WindRose_NET.My.MyProject.Forms.frmKML.ShowDialog()
         Assert.Equal(CInt(0.25 * oFrame.Width), oLeft)
         Assert.Equal(CInt(0.25 * oFrame.Height), oTop)
+        ' OK with the marker where it was keeps the position
+        Assert.Equal(0.25, CDbl(sX))
+        Assert.Equal(0.75, CDbl(sY))
     End Sub
 
 End Class

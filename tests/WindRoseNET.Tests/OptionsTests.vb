@@ -103,6 +103,49 @@ Public Class OptionsTests
         Assert.Equal(23, oTurbine.iLevels)
         Assert.Equal(25.0F, oTurbine.rPower(4))
         Assert.Empty(Messages)
+
+        ' a file whose model was edited is refused, and no turbine of the earlier file is offered
+        Dim sEdited As String = TestFile("edited.trb", File.ReadAllText(sFile).Replace(">AW-50<", ">AW-55<"))
+        WhenShown(Of frmWindPower)(Sub(f)
+                                       f.chkUseFile.Checked = True
+                                       ChooseFile(sFile)
+                                       f.btnLoad.PerformClick()
+                                       ChooseFile(sEdited)
+                                       f.btnLoad.PerformClick()
+                                       sChoice = f.cmbTurbine.Items.Cast(Of String)().FirstOrDefault(Function(x) x = "Acme - AW-50")
+                                       f.Close()
+                                   End Sub)
+        Click(Main.WindPowerToolStripButton)
+        Assert.Equal({"Turbine file is not valid."}, Messages)
+        Assert.Null(sChoice)
+    End Sub
+
+    <Fact>
+    Public Sub IntervalsRefusedOnOkStayAsTheyWereWhenTheDialogIsLeft()
+        Dim iBefore As Short = iIntervals
+        Dim rSecond As Single = Ranges(1).InitialValue
+        MessageAnswer = DialogResult.Yes
+        WhenShown(Of frmIntervals)(Sub(f)
+                                       ' the second level no longer starts where the first ends
+                                       f.lstViewLevels.Items(1).Selected = True
+                                       f.txtInitialValue.Text = (rSecond + 1).ToString
+                                       f.btnAdd.PerformClick()
+                                       f.btnOk.PerformClick()
+                                       f.btnExit.PerformClick()
+                                   End Sub)
+        Click(Main.IntervalsToolStripMenuItem)
+        Assert.Contains(Messages, Function(m) m.StartsWith("Levels must be consecutive."))
+        Assert.Equal(iBefore, iIntervals)
+        Assert.Equal(CInt(iBefore), Ranges.Length)
+        Assert.Equal(rSecond, Ranges(1).InitialValue)
+    End Sub
+
+    <Fact>
+    Public Sub TitleDialogLeftWithoutOkKeepsTheNotesShown()
+        NotesPlot.bShow = True
+        WhenShown(Of frmTitle)(Sub(f) f.btnExit.PerformClick())
+        Click(Main.TitleToolStripMenuItem)
+        Assert.True(NotesPlot.bShow)
     End Sub
 
 End Class

@@ -61,6 +61,25 @@ Public Class WindPowerTests
     End Sub
 
     <Fact>
+    Public Sub WindPowerDialogRefusesASeparatorAloneAndTheTurbinesFileWithNoTurbine()
+        Messages.Clear()
+        Dim iRows As Integer
+        WhenShown(Of frmWindPower)(Sub(f)
+                                       f.txtWindSpeed.Text = "."
+                                       f.txtPower.Text = "5"
+                                       f.btnAddPower.PerformClick()
+                                       iRows = f.lstViewPower.Items.Count
+                                       f.chkUseFile.Checked = True
+                                       f.btnOk.PerformClick()
+                                       f.Close()
+                                   End Sub)
+        Click(Main.WindPowerToolStripButton)
+        Assert.Equal(4, iRows)
+        Assert.False(WindPower.bUseTurbinesFile)
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
     Public Sub WindPowerChartsShowTheirSeries()
         Messages.Clear()
         For Each oItem As ToolStripMenuItem In {Main.WeibullToolStripMenuItem1, Main.RayleighToolStripMenuItem1, Main.WorkingEventsToolStripMenuItem1}
